@@ -147,6 +147,12 @@ Public Class Form4
         End If
     End Sub
 
+    Private Sub Form4_MouseDown(sender As Object, e As MouseEventArgs)
+        If e.Button = MouseButtons.Left Then
+            mousePoint = New Point(e.X, e.Y)
+        End If
+    End Sub
+
     Private Sub フォントの変更ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles フォントの変更ToolStripMenuItem.Click
         FontDialog1.FontMustExist = True
         If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then

@@ -22,6 +22,12 @@ Public Class Form8
             Me.Top += e.Y - mousePoint.Y
         End If
     End Sub
+
+    Private Sub Form8_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If e.Button = System.Windows.Forms.MouseButtons.Left Then
+            mousePoint = New Point(e.X, e.Y)
+        End If
+    End Sub
     Private Sub Form8_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim rMenu As RegistryKey = _
          Registry.CurrentUser.OpenSubKey("Software\ねこふせん", True)
