@@ -131,6 +131,7 @@ Partial Class Form1
         Me.ListBox2.Location = New System.Drawing.Point(136, 304)
         Me.ListBox2.Name = "ListBox2"
         Me.ListBox2.Size = New System.Drawing.Size(38, 16)
+        Me.ListBox2.Sorted = True
         Me.ListBox2.TabIndex = 16
         Me.ListBox2.Visible = False
         '
@@ -152,6 +153,7 @@ Partial Class Form1
         Me.ListBox1.Location = New System.Drawing.Point(164, 304)
         Me.ListBox1.Name = "ListBox1"
         Me.ListBox1.Size = New System.Drawing.Size(10, 16)
+        Me.ListBox1.Sorted = True
         Me.ListBox1.TabIndex = 13
         Me.ListBox1.Visible = False
         '

@@ -6,7 +6,7 @@ Imports System.IO
 ''' <summary>
 ''' Main window for note entry, style choice, the log menu and the tray icon. Each note is kept as a
 ''' numbered .txt file in texts plus a registry subkey of the same number under Software\ねこふせん,
-''' holding LocationX, LocationY, formname and timertime.
+''' holding LocationX, LocationY, FormName and timertime.
 ''' </summary>
 Public Class Form1
 
@@ -196,9 +196,8 @@ Public Class Form1
         Dim finish As String
         finish = regkey1.GetValue("finish")
 
-        ' Registry value names are case-insensitive, so "shutdownway" matches the "shutdownWay"
-        ' written at close. A missing value converts to 0.
-        Dim shutdownway As Integer = Module1.regkey.GetValue("shutdownway")
+        ' The "shutdownWay" written at close. A missing value converts to 0.
+        Dim shutdownway As Integer = Module1.regkey.GetValue("shutdownWay")
 
         ' With no saved font name, the designer font is kept. fontsize was saved as text and
         ' converts back to a size here.
@@ -390,10 +389,10 @@ Public Class Form1
                     End If
 
                     ' The hidden TextBox2 to TextBox5 carry the values across the delete. A
-                    ' missing LocationX, LocationY or formname becomes 0.
+                    ' missing LocationX, LocationY or FormName becomes 0.
                     TextBox2.Text = CType(writerer2.GetValue("LocationX"), Integer)
                     TextBox3.Text = CType(writerer2.GetValue("LocationY"), Integer)
-                    TextBox4.Text = CType(writerer2.GetValue("formname"), Integer)
+                    TextBox4.Text = CType(writerer2.GetValue("FormName"), Integer)
 
                     ' A missing timertime is carried over as an empty string.
                     If writerer2.GetValue("timertime") = Nothing Then
@@ -438,7 +437,7 @@ Public Class Form1
 
                     regkeys.SetValue("LocationX", receive)
                     regkeys.SetValue("LocationY", receive2)
-                    regkeys.SetValue("formname", receive3)
+                    regkeys.SetValue("FormName", receive3)
                     regkeys.SetValue("timertime", receive4)
 
                     ' Only formname values 2 to 7 and 9 open a form here. Any other value leaves
@@ -582,7 +581,7 @@ Public Class Form1
 
                     TextBox2.Text = CType(writerer2.GetValue("LocationX"), Integer)
                     TextBox3.Text = CType(writerer2.GetValue("LocationY"), Integer)
-                    TextBox4.Text = CType(writerer2.GetValue("formname"), Integer)
+                    TextBox4.Text = CType(writerer2.GetValue("FormName"), Integer)
 
                     If writerer2.GetValue("timertime") = Nothing Then
                         TextBox5.Text = ""
@@ -623,7 +622,7 @@ Public Class Form1
 
                     regkeys.SetValue("LocationX", receive)
                     regkeys.SetValue("LocationY", receive2)
-                    regkeys.SetValue("formname", receive3)
+                    regkeys.SetValue("FormName", receive3)
                     regkeys.SetValue("timertime", receive4)
 
 
@@ -687,7 +686,7 @@ Public Class Form1
 
         PictureBox1.Size = New Size(90, 65)
         PictureBox1.Location = New Point(120, 127)
-        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "04" & ".jpg")
+        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & IO.Path.DirectorySeparatorChar & "04" & ".jpg")
 
     End Sub
 
@@ -709,7 +708,7 @@ Public Class Form1
 
         PictureBox1.Size = New Size(90, 65)
         PictureBox1.Location = New Point(120, 127)
-        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "05" & ".jpg")
+        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & IO.Path.DirectorySeparatorChar & "05" & ".jpg")
 
 
     End Sub
@@ -730,7 +729,7 @@ Public Class Form1
 
         PictureBox1.Size = New Size(90, 65)
         PictureBox1.Location = New Point(120, 127)
-        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "02" & ".jpg")
+        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & IO.Path.DirectorySeparatorChar & "02" & ".jpg")
 
     End Sub
 
@@ -750,7 +749,7 @@ Public Class Form1
 
         PictureBox1.Size = New Size(90, 65)
         PictureBox1.Location = New Point(120, 127)
-        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "01" & ".jpg")
+        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & IO.Path.DirectorySeparatorChar & "01" & ".jpg")
 
 
     End Sub
@@ -771,7 +770,7 @@ Public Class Form1
         ' and 101 + 91 = 192, the same as 120 + 90 and 127 + 65.
         PictureBox1.Size = New Size(60, 91)
         PictureBox1.Location = New Point(150, 101)
-        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "03" & ".jpg")
+        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & IO.Path.DirectorySeparatorChar & "03" & ".jpg")
 
     End Sub
 
@@ -789,7 +788,7 @@ Public Class Form1
 
         PictureBox1.Size = New Size(90, 65)
         PictureBox1.Location = New Point(120, 127)
-        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "06" & ".jpg")
+        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & IO.Path.DirectorySeparatorChar & "06" & ".jpg")
 
 
     End Sub
@@ -810,7 +809,7 @@ Public Class Form1
 
         PictureBox1.Size = New Size(90, 65)
         PictureBox1.Location = New Point(120, 127)
-        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "07" & ".jpg")
+        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & IO.Path.DirectorySeparatorChar & "07" & ".jpg")
 
 
     End Sub
@@ -1036,7 +1035,7 @@ Public Class Form1
 
         PictureBox1.Size = New Size(90, 65)
         PictureBox1.Location = New Point(120, 127)
-        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "04" & ".jpg")
+        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & IO.Path.DirectorySeparatorChar & "04" & ".jpg")
 
 
     End Sub
@@ -1058,7 +1057,7 @@ Public Class Form1
 
         PictureBox1.Size = New Size(90, 65)
         PictureBox1.Location = New Point(120, 127)
-        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "05" & ".jpg")
+        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & IO.Path.DirectorySeparatorChar & "05" & ".jpg")
 
     End Sub
 
@@ -1079,7 +1078,7 @@ Public Class Form1
 
         PictureBox1.Size = New Size(90, 65)
         PictureBox1.Location = New Point(120, 127)
-        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "02" & ".jpg")
+        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & IO.Path.DirectorySeparatorChar & "02" & ".jpg")
 
     End Sub
 
@@ -1100,7 +1099,7 @@ Public Class Form1
 
         PictureBox1.Size = New Size(90, 65)
         PictureBox1.Location = New Point(120, 127)
-        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "01" & ".jpg")
+        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & IO.Path.DirectorySeparatorChar & "01" & ".jpg")
 
     End Sub
 
@@ -1119,7 +1118,7 @@ Public Class Form1
 
         PictureBox1.Size = New Size(60, 91)
         PictureBox1.Location = New Point(150, 101)
-        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "03" & ".jpg")
+        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & IO.Path.DirectorySeparatorChar & "03" & ".jpg")
 
     End Sub
 
@@ -1138,7 +1137,7 @@ Public Class Form1
 
         PictureBox1.Size = New Size(90, 65)
         PictureBox1.Location = New Point(120, 127)
-        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "06" & ".jpg")
+        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & IO.Path.DirectorySeparatorChar & "06" & ".jpg")
 
     End Sub
 
@@ -1156,7 +1155,7 @@ Public Class Form1
 
         PictureBox1.Size = New Size(90, 65)
         PictureBox1.Location = New Point(120, 127)
-        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "07" & ".jpg")
+        PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & IO.Path.DirectorySeparatorChar & "07" & ".jpg")
 
 
     End Sub

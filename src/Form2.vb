@@ -48,6 +48,8 @@ Public Class Form2
         If Form1.TextBox2.Text = "" Then
         Else
             '設定した場所
+            ' A saved place wins over CenterScreen, which Mono applies after Load.
+            Me.StartPosition = FormStartPosition.Manual
             Me.Location = New Point(CInt(Form1.TextBox2.Text), CInt(Form1.TextBox3.Text))
         End If
         '再起動用

@@ -40,6 +40,8 @@ Public Class Form3
         Else
             ' The saved X and Y strings are converted to numbers implicitly. An empty X keeps the
             ' centered start position.
+            ' A saved place wins over CenterScreen, which Mono applies after Load.
+            Me.StartPosition = FormStartPosition.Manual
             Me.Location = New Point(Form1.TextBox2.Text, Form1.TextBox3.Text)
         End If
         Me.ContextMenuStrip = ContextMenuStrip1

@@ -63,6 +63,8 @@ Public Class Form4
         If Form1.TextBox2.Text = "" Then
         Else
             ' An empty X keeps the CenterScreen start position.
+            ' A saved place wins over CenterScreen, which Mono applies after Load.
+            Me.StartPosition = FormStartPosition.Manual
             Me.Location = New Point(Form1.TextBox2.Text, Form1.TextBox3.Text)
         End If
 

@@ -49,6 +49,8 @@ Public Class Form6
         reg = Registry.CurrentUser.CreateSubKey("Software\ねこふせん\" & Label2.Text)
         If Form1.TextBox2.Text = "" Then
         Else
+            ' A saved place wins over CenterScreen, which Mono applies after Load.
+            Me.StartPosition = FormStartPosition.Manual
             Me.Location = New Point(CType(Form1.TextBox2.Text, Integer), CType(Form1.TextBox3.Text, Integer))
         End If
 

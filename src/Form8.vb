@@ -65,14 +65,14 @@ Public Class Form8
         Else
             TextBox2.Text = CInt(r.GetValue("LocationX"))
             TextBox3.Text = CInt(r.GetValue("LocationY"))
-            TextBox4.Text = CInt(r.GetValue("formname"))
+            TextBox4.Text = CInt(r.GetValue("FormName"))
             a = TextBox2.Text
             b = TextBox3.Text
             c = TextBox4.Text
 
             Form1.TextBox2.Text = CInt(r.GetValue("LocationX"))
             Form1.TextBox3.Text = CInt(r.GetValue("LocationY"))
-            Form1.TextBox4.Text = CInt(r.GetValue("formname"))
+            Form1.TextBox4.Text = CInt(r.GetValue("FormName"))
         End If
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
