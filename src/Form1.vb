@@ -474,8 +474,12 @@ Public Class Form1
             End If
 
 
-            WindowState = FormWindowState.Minimized
-            ShowInTaskbar = False
+            ' Under Mono, ShowInTaskbar makes a new window, which during Load runs Load again and
+            ' comes up unminimised: so the window goes to the tray once Load has ended, minimised last.
+            BeginInvoke(Sub()
+                            ShowInTaskbar = False
+                            WindowState = FormWindowState.Minimized
+                        End Sub)
 
         Else
 

@@ -1,0 +1,64 @@
+Imports System.IO
+Imports System.Text
+Imports Microsoft.Win32
+Imports ねこふせん
+
+Public Class RestoreTests
+
+    <Fact>
+    Public Sub NotesComeBackRenumberedFrom101WithTheirOwnTextPlaceStyleAndReminder()
+        Fresh()
+        Quit()
+        Dim later = DateTime.Now.AddDays(1).ToString("yyyy/MM/dd HH:mm")
+        Dim styles = {2, 3, 4, 5, 6, 7, 9, 4}
+        For i = 0 To styles.Length - 1
+            Stored(3 + i * 7, "ねこ" & i, 20 + i * 10, styles(i), If(i = 2, later, ""))
+        Next
+
+        Dim main = UI.Main()
+
+        Assert.Equal(100 + styles.Length, aika)
+        Assert.Equal(FormWindowState.Normal, UI.Run(Function() main.WindowState))
+        ' Sorted as text, as Windows lists them: 10, 17, 24, 3, 31, 38, 45, 52.
+        Dim order = {1, 2, 3, 0, 4, 5, 6, 7}
+        For n = 0 To order.Length - 1
+            Dim i = order(n)
+            Dim back = Note(101 + n)
+            Assert.Equal("ねこ" & i, Shown(back))
+            Assert.Equal("Form" & styles(i), back.GetType().Name)
+            Assert.Equal(New Drawing.Point(20 + i * 10, 50), UI.Run(Function() back.Location))
+            Assert.Equal(If(i = 2, later, ""), Key(101 + n).GetValue("timertime"))
+            Assert.Equal("ねこ" & i, File.ReadAllText(Path.Combine(texts, 101 + n & ".txt"), Encoding.GetEncoding(932)))
+        Next
+        Assert.Equal(styles.Length, Directory.GetFiles(texts).Length)
+        Assert.Null(Key(3))
+    End Sub
+
+    <Fact>
+    Public Sub AfterAWindowsShutdownTheNotesComeBackWithTheWindowInTheTray()
+        Fresh()
+        Quit()
+        Stored(1, "しゃっとだうん", 40, 5)
+        Registry.CurrentUser.OpenSubKey("Software\ねこふせん", True).SetValue("shutdownWay", "1")
+
+        Dim main = UI.Main()
+
+        Assert.True(Within(Function() main.WindowState = FormWindowState.Minimized))
+        Assert.False(UI.Run(Function() main.ShowInTaskbar))
+        Assert.IsType(Of Form5)(Note(101))
+        Assert.Equal("しゃっとだうん", Shown(Note(101)))
+    End Sub
+
+    <Fact>
+    Public Sub ClosingStoresTheShutdownValueAndAnUnknownStyleComesBackAsForm2()
+        Fresh()
+        Quit()
+        Assert.Equal("0", Registry.CurrentUser.OpenSubKey("Software\ねこふせん").GetValue("shutdownWay"))
+        Stored(1, "ふめい", 40, 8)
+
+        UI.Main()
+
+        Assert.IsType(Of Form2)(Note(101))
+    End Sub
+
+End Class
