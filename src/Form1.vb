@@ -168,12 +168,13 @@ Public Class Form1
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         'WM_SYSCOMMAND かつ SC_CLOSE のとき
         If m.Msg = 274 And m.WParam.ToInt32() = 61536 Then
-            '最小化する処理
-            WindowState = FormWindowState.Minimized
             ' A title-bar close (WM_SYSCOMMAND with SC_CLOSE) only hides the window to the tray.
             ' FormClosed therefore runs only through Me.Close from the menus or other close paths
-            ' such as Windows shutdown.
+            ' such as Windows shutdown. ShowInTaskbar comes first: under Mono it makes a new
+            ' window, which would come up unminimised.
             ShowInTaskbar = False
+            '最小化する処理
+            WindowState = FormWindowState.Minimized
         Else
             ' Me.Close and every other message pass through here, so the menu exit items still
             ' close the form.
