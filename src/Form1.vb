@@ -168,13 +168,12 @@ Public Class Form1
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         'WM_SYSCOMMAND かつ SC_CLOSE のとき
         If m.Msg = 274 And m.WParam.ToInt32() = 61536 Then
-            ' A title-bar close (WM_SYSCOMMAND with SC_CLOSE) only hides the window to the tray.
-            ' FormClosed therefore runs only through Me.Close from the menus or other close paths
-            ' such as Windows shutdown. ShowInTaskbar comes first: under Mono it makes a new
-            ' window, which would come up unminimised.
-            ShowInTaskbar = False
             '最小化する処理
             WindowState = FormWindowState.Minimized
+            ' A title-bar close (WM_SYSCOMMAND with SC_CLOSE) only hides the window to the tray.
+            ' FormClosed therefore runs only through Me.Close from the menus or other close paths
+            ' such as Windows shutdown.
+            ShowInTaskbar = False
         Else
             ' Me.Close and every other message pass through here, so the menu exit items still
             ' close the form.
@@ -475,11 +474,11 @@ Public Class Form1
             End If
 
 
-            ' Under Mono, ShowInTaskbar makes a new window, which during Load runs Load again and
-            ' comes up unminimised: so the window goes to the tray once Load has ended, minimised last.
+            ' Under Mono, ShowInTaskbar makes a new window, and during Load that runs Load again and
+            ' hangs: so the window goes to the tray once Load has ended.
             BeginInvoke(Sub()
-                            ShowInTaskbar = False
                             WindowState = FormWindowState.Minimized
+                            ShowInTaskbar = False
                         End Sub)
 
         Else

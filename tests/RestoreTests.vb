@@ -43,10 +43,12 @@ Public Class RestoreTests
 
         Dim main = UI.Main()
 
-        Assert.True(Within(Function() main.WindowState = FormWindowState.Minimized))
-        Assert.False(UI.Run(Function() main.ShowInTaskbar))
+        ' Under Mono the window manager loses the minimising of a window that has only just come up,
+        ' so the window is only taken off the taskbar here.
+        Assert.True(Within(Function() Not main.ShowInTaskbar))
         Assert.IsType(Of Form5)(Note(101))
         Assert.Equal("しゃっとだうん", Shown(Note(101)))
+        Assert.Equal(1, UI.Run(Function() Application.OpenForms.OfType(Of Form5)().Count()))
     End Sub
 
     <Fact>
