@@ -13,8 +13,7 @@ Public Class NoteTests
     <Fact>
     Public Sub DraggingANoteOfEachStyleMovesItAndStoresItsPlace()
         Dim main = Fresh()
-        For Each style In UI.Run(Function() {main.ダンボールねこ１ToolStripMenuItem, main.ダンボールねこ２ToolStripMenuItem, main.くろねこToolStripMenuItem,
-                                           main.白黒ねこToolStripMenuItem, main.おしゃべりねこToolStripMenuItem, main.ななめねこToolStripMenuItem, main.ぐっすりねこToolStripMenuItem})
+        For Each style In Styles(main)
             Dim picked = style
             Dim moved = Post("drag", Function(m) picked)
             Dim start = UI.Run(Function() moved.Location)

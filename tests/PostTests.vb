@@ -21,8 +21,7 @@ Public Class PostTests
     <Fact>
     Public Sub EachStyleItemChecksOnlyItselfShowsItsPictureAndPostsItsForm()
         Dim main = Fresh()
-        Dim items = UI.Run(Function() {main.ダンボールねこ１ToolStripMenuItem, main.ダンボールねこ２ToolStripMenuItem, main.くろねこToolStripMenuItem,
-                                       main.白黒ねこToolStripMenuItem, main.おしゃべりねこToolStripMenuItem, main.ななめねこToolStripMenuItem, main.ぐっすりねこToolStripMenuItem})
+        Dim items = Styles(main)
         Dim pictureItems = UI.Run(Function() {main.ダンボールねこ１ToolStripMenuItem1, main.ダンボールねこ２ToolStripMenuItem1, main.くろねこToolStripMenuItem1,
                                               main.白黒ねこToolStripMenuItem1, main.おしゃべりねこToolStripMenuItem1, main.ななめねこToolStripMenuItem1, main.ぐっすりねこToolStripMenuItem1})
         Dim forms = {GetType(Form2), GetType(Form3), GetType(Form4), GetType(Form5), GetType(Form6), GetType(Form7), GetType(Form9)}

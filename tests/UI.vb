@@ -137,6 +137,12 @@ Module UI
         Run(Sub() note.ContextMenuStrip.Items(item).PerformClick())
     End Sub
 
+    ''' <summary>The 付箋の種類 menu's seven style items, in the order of Form2–Form7 and Form9.</summary>
+    Public Function Styles(ByVal main As Form1) As ToolStripMenuItem()
+        Return Run(Function() {main.ダンボールねこ１ToolStripMenuItem, main.ダンボールねこ２ToolStripMenuItem, main.くろねこToolStripMenuItem,
+                               main.白黒ねこToolStripMenuItem, main.おしゃべりねこToolStripMenuItem, main.ななめねこToolStripMenuItem, main.ぐっすりねこToolStripMenuItem})
+    End Function
+
     ''' <summary>Posts text as a note of the style that the menu item picks, and returns the note.</summary>
     Public Function Post(ByVal text As String, Optional ByVal style As Func(Of Form1, ToolStripMenuItem) = Nothing) As Form
         Run(Sub()
