@@ -183,6 +183,9 @@ Public Class Form1
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
+        ' Mono raises Load again whenever ShowInTaskbar makes the window anew: this runs once.
+        RemoveHandler MyBase.Load, AddressOf Form1_Load
+
         Dim regkey1 As Microsoft.Win32.RegistryKey
         Dim fontname As String
         Dim fontsize As String
@@ -474,8 +477,8 @@ Public Class Form1
             End If
 
 
-            ' Under Mono, ShowInTaskbar makes a new window, and during Load that runs Load again and
-            ' hangs: so the window goes to the tray once Load has ended.
+            ' Under Mono, ShowInTaskbar makes a new window, and one made during Load waits forever to
+            ' be shown: so the window goes to the tray once Load has ended.
             BeginInvoke(Sub()
                             WindowState = FormWindowState.Minimized
                             ShowInTaskbar = False

@@ -94,17 +94,25 @@ Public Class MainMenuTests
     <Fact>
     Public Sub TheTitleBarCloseOnlyMinimisesAndTheTrayItemsOpenAndEnd()
         Dim main = Fresh()
+        Post("とれい", Function(m) m.くろねこToolStripMenuItem)
+        Dim number = aika
         Dim wndProc = GetType(Form1).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
 
         ' WM_SYSCOMMAND with SC_CLOSE, as the title bar's close button sends it. The window manager
         ' here may lose the minimising of a window that ShowInTaskbar has just made anew, so the
-        ' tray is seen by the window leaving the taskbar while staying open.
+        ' tray is seen by the window leaving the taskbar while staying open. Mono's new window is
+        ' not Created until it is shown again, which raises Load.
         UI.Run(Sub() wndProc.Invoke(main, {Message.Create(main.Handle, 274, New IntPtr(61536), IntPtr.Zero)}))
-        Assert.True(Within(Function() Not main.ShowInTaskbar))
+        Assert.True(Within(Function() Not main.ShowInTaskbar AndAlso Not main.Created))
         Assert.False(UI.Run(Function() main.IsDisposed))
 
         UI.Run(Sub() main.付箋を開くToolStripMenuItem.PerformClick())
         Assert.True(Within(Function() main.WindowState = FormWindowState.Normal AndAlso main.ShowInTaskbar))
+        ' Back from the tray, the note is still one window with its own number and file.
+        Assert.Equal(1, UI.Run(Function() Application.OpenForms.OfType(Of Form4)().Count()))
+        Assert.Equal("とれい", Shown(Note(number)))
+        Assert.Equal({Path.Combine(texts, number & ".txt")}, Directory.GetFiles(texts))
+        Assert.NotNull(Key(number))
 
         For Each ending In {Function(m As Form1) m.すべて終了させるToolStripMenuItem, Function(m As Form1) m.付箋を終了するToolStripMenuItem1}
             main = UI.Main()
