@@ -5,10 +5,6 @@ Imports ねこふせん
 
 Public Class MainMenuTests
 
-    Private Shared Function Setting(ByVal name As String) As Object
-        Return Registry.CurrentUser.OpenSubKey("Software\ねこふせん").GetValue(name)
-    End Function
-
     <Fact>
     Public Sub LoggingIsSwitchedByItsItemAndReadBackAtStart()
         Dim main = Fresh()

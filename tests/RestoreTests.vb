@@ -55,7 +55,7 @@ Public Class RestoreTests
     Public Sub ClosingStoresTheShutdownValueAndAnUnknownStyleComesBackAsForm2()
         Fresh()
         Quit()
-        Assert.Equal("0", Registry.CurrentUser.OpenSubKey("Software\ねこふせん").GetValue("shutdownWay"))
+        Assert.Equal("0", Setting("shutdownWay"))
         Stored(1, "ふめい", 40, 8)
 
         UI.Main()

@@ -169,6 +169,11 @@ Module UI
         Return Registry.CurrentUser.OpenSubKey("Software\ねこふせん\" & number)
     End Function
 
+    ''' <summary>A value of the program's own key, Software\ねこふせん.</summary>
+    Public Function Setting(ByVal name As String) As Object
+        Return Registry.CurrentUser.OpenSubKey("Software\ねこふせん").GetValue(name)
+    End Function
+
     Public Function Log() As String
         Return File.ReadAllText(Path.Combine(loglog, "log.txt"), Text.Encoding.GetEncoding(932))
     End Function
