@@ -68,8 +68,7 @@ Public Class Form1
         ' False overwrites any existing file with the same number.
         path = texts & "\" & aika & ".txt"
 
-        ' Code page 932 is Shift_JIS. The restore reads these files with Encoding.Default, the
-        ' system ANSI code page; the two agree where that page is 932.
+        ' Code page 932 is Shift_JIS, in which the restore and Form8 read these files.
         Dim sw As New StreamWriter(path, False, System.Text.Encoding.GetEncoding(932))
         sw.Write(TextBox1.Text)
         'TextBox1に書かれていることをtxtファイルに書き込む
@@ -360,15 +359,11 @@ Public Class Form1
 
                     '指定したパスにファイルが存在しない場合は抜ける
 
-                    Dim filereader As New StreamReader(textsss, System.Text.Encoding.Default)
+                    Dim filereader As New StreamReader(textsss, System.Text.Encoding.GetEncoding(932))
 
                     'ファイルからTextBox1に読み込む
                     TextBox1.Text = filereader.ReadToEnd()
                     filereader.Close()
-
-                    ' From here the text lives only in TextBox1 until it is rewritten under the
-                    ' new number below.
-                    File.Delete(textsss)
 
                     Dim ryo7 As String
 
@@ -390,6 +385,10 @@ Public Class Form1
 
                         Exit Sub
                     End If
+
+                    ' From here the text lives only in TextBox1 until it is rewritten under the
+                    ' new number below.
+                    File.Delete(textsss)
 
                     ' The hidden TextBox2 to TextBox5 carry the values across the delete. A
                     ' missing LocationX, LocationY or FormName becomes 0.
@@ -559,13 +558,11 @@ Public Class Form1
 
                     '指定したパスにファイルが存在しない場合は抜ける
 
-                    Dim filereader As New StreamReader(textsss, System.Text.Encoding.Default)
+                    Dim filereader As New StreamReader(textsss, System.Text.Encoding.GetEncoding(932))
 
                     'ファイルからTextBox1に読み込む
                     TextBox1.Text = filereader.ReadToEnd()
                     filereader.Close()
-
-                    File.Delete(textsss)
 
                     Dim ryo7 As String
 
@@ -585,6 +582,8 @@ Public Class Form1
 
                         Exit Sub
                     End If
+
+                    File.Delete(textsss)
 
                     TextBox2.Text = CType(writerer2.GetValue("LocationX"), Integer)
                     TextBox3.Text = CType(writerer2.GetValue("LocationY"), Integer)

@@ -55,6 +55,7 @@ Public Class Form2
         '再起動用
         ContextMenuStrip = ContextMenuStrip1
         Dim formName = CStr(2)
+        reg.Close()
         reg = Microsoft.Win32.Registry.CurrentUser.CreateSubKey( _
                "Software\ねこふせん\" & Label2.Text)
         reg.SetValue("FormName", formName)
@@ -88,6 +89,7 @@ Public Class Form2
         ' The VB = compares Nothing as an empty string, so both a missing value and the "" written
         ' below end Load here without starting Timer1.
         If reg.GetValue("timertime") = Nothing Then
+            reg.Close()
             Exit Sub
         End If
 
@@ -103,9 +105,11 @@ Public Class Form2
             registryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey( _
                 "Software\ねこふせん\" & Label2.Text, True)
             registryKey.SetValue("timertime", "")
+            registryKey.Close()
         Else
             Timer1.Start()
         End If
+        reg.Close()
 
 
     End Sub
@@ -255,14 +259,14 @@ Public Class Form2
         Label5.Text = timenow
         Label6.Text = CStr(registryKey.GetValue("timertime"))
 
-        ' Until a reminder time is written, Label6 stays "" and never equals Label5, so ticking
-        ' has no effect.
+        ' Until a reminder time is written, Label6 stays "", so ticking has no effect.
         If Label6.Text = "" Then
         Else
             ToolTip1.SetToolTip(Label1, "タイマー設定時間 " & Label6.Text)
         End If
         '一致したとき
-        If Label5.Text = Label6.Text Then
+        ' A minute that passed between ticks (a machine asleep or busy) counts as well.
+        If Label6.Text <> "" And Label5.Text >= Label6.Text Then
             Timer1.Enabled = False
             '通知する
             Call IsAeroEnabled()
@@ -278,7 +282,7 @@ Public Class Form2
             registryKey.DeleteValue("timertime")
             MsgBox("タイマーで設定した時間が来ました。")
         End If
-
+        registryKey.Close()
 
     End Sub
 End Class

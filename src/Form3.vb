@@ -64,11 +64,13 @@ Public Class Form3
 
         Dim formname As String
         formname = 3
+        reg.Close()
         reg = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\ねこふせん\" & Label2.Text)
 
         reg.SetValue("FormName", formname)
 
         If reg.GetValue("timertime") = Nothing Then
+            reg.Close()
             Exit Sub
         End If
 
@@ -90,6 +92,7 @@ Public Class Form3
             Timer1.Start()
 
         End If
+        reg.Close()
 
     End Sub
     Private Sub この付箋を閉じるToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles この付箋を閉じるToolStripMenuItem.Click
@@ -234,9 +237,9 @@ Public Class Form3
             ToolTip1.SetToolTip(Label1, "タイマー設定時間 " + Label6.Text)
         End If
 
-        ' The match is exact to the minute, so the reminder fires only if a tick lands within that
-        ' minute. If a tick is delayed past it, the reminder is never shown.
-        If Label5.Text = Label6.Text Then
+        ' The reminder fires in its minute, or at the first tick after it if none landed within
+        ' it (a machine asleep or busy).
+        If Label6.Text <> "" And Label5.Text >= Label6.Text Then
             ' The timer is stopped before the modal message box so that ticks during the box
             ' cannot raise the alert again.
             Timer1.Enabled = False
@@ -256,6 +259,7 @@ Public Class Form3
             regkey.DeleteValue("timertime")
             MsgBox("タイマーで設定した時間が来ました。")
         End If
+        regkey.Close()
 
     End Sub
 

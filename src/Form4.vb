@@ -89,11 +89,13 @@ Public Class Form4
         End If
 
         formname = 4
+        reg.Close()
         reg = Registry.CurrentUser.CreateSubKey("Software\ねこふせん\" & Me.Label2.Text)
         reg.SetValue("FormName", formname)
 
         ' With no timertime stored, there is no reminder and the timer stays off.
         If reg.GetValue("timertime") = Nothing Then
+            reg.Close()
             Exit Sub
         End If
 
@@ -107,6 +109,7 @@ Public Class Form4
         Else
             Timer1.Start()
         End If
+        reg.Close()
 
     End Sub
 
@@ -157,6 +160,8 @@ Public Class Form4
 
     Private Sub フォントの変更ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles フォントの変更ToolStripMenuItem.Click
         FontDialog1.FontMustExist = True
+        ' The dialog shows no colours, so it hands back the note's own white.
+        FontDialog1.Color = Label1.ForeColor
         If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             Label1.Font = FontDialog1.Font
             Label1.ForeColor = FontDialog1.Color
@@ -221,15 +226,15 @@ Public Class Form4
         Dim now As String = date1.ToString("yyyy/MM/dd HH:mm")
 
         Me.Label5.Text = now
-        Me.Label6.Text = reg.GetValue("timertime", False)
+        Me.Label6.Text = reg.GetValue("timertime", "")
         If Me.Label6.Text = "" Then
         Else
             ToolTip1.SetToolTip(Me.Label1, "タイマー設定時間 " & Me.Label6.Text)
         End If
 
-        ' The times must match exactly to the minute. The alert fires only when a tick falls
-        ' inside the stored minute.
-        If Me.Label5.Text = Me.Label6.Text Then
+        ' The alert fires in the stored minute, or at the first tick after it if none fell inside
+        ' it.
+        If Me.Label6.Text <> "" And Me.Label5.Text >= Me.Label6.Text Then
             ' Stop the timer before the modal MsgBox. Ticks keep arriving while it is open and
             ' would raise the alert again.
             Timer1.Enabled = False
@@ -248,6 +253,7 @@ Public Class Form4
             MsgBox("タイマーで設定した時間が来ました。")
 
         End If
+        reg.Close()
     End Sub
 
     Private Sub タイマーToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles タイマーToolStripMenuItem.Click

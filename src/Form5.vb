@@ -85,6 +85,7 @@ Public Class Form5
 
         ' LocationChanged closes reg, and it may already have fired from the Location assignment,
         ' so the key is opened again before writing.
+        reg.Close()
         reg = Registry.CurrentUser.CreateSubKey("Software\ねこふせん\" & Label2.Text)
 
 
@@ -97,6 +98,7 @@ Public Class Form5
         Dim set_time As String
 
         If reg.GetValue("timertime") = Nothing Then
+            reg.Close()
             Exit Sub
 
         End If
@@ -114,6 +116,7 @@ Public Class Form5
             Timer1.Start()
 
         End If
+        reg.Close()
     End Sub
 
     Private Sub この付箋を閉じるToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles この付箋を閉じるToolStripMenuItem.Click
@@ -193,6 +196,8 @@ Public Class Form5
 
     Private Sub フォントの変更ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles フォントの変更ToolStripMenuItem.Click
         FontDialog1.FontMustExist = True
+        ' The dialog shows no colours, so it hands back the note's own white.
+        FontDialog1.Color = Label1.ForeColor
 
         If FontDialog1.ShowDialog = System.Windows.Forms.DialogResult.OK Then
             Label1.Font = FontDialog1.Font
@@ -264,9 +269,9 @@ Public Class Form5
             ToolTip1.SetToolTip(Label1, "タイマー設定時間 " + Label6.Text)
         End If
 
-        ' The match is on whole-minute text, so the alarm fires only if a tick lands within that
-        ' same minute.
-        If Me.Label5.Text = Label6.Text = True Then
+        ' The alarm fires in its minute, or at the first tick after it if none landed within that
+        ' minute.
+        If Label6.Text <> "" And Me.Label5.Text >= Label6.Text = True Then
             ' Stop ticking before the modal MsgBox, otherwise further ticks in the same minute
             ' would raise the alarm again.
             Me.Timer1.Enabled = False
@@ -287,6 +292,7 @@ Public Class Form5
             system.DeleteValue("timertime")
             MsgBox("タイマーで設定した時間が来ました。")
         End If
+        system.Close()
 
     End Sub
 

@@ -74,12 +74,14 @@ Public Class Form6
             End If
         End If
         resName = CType(6, String)
+        reg.Close()
         reg = Registry.CurrentUser.CreateSubKey("Software\ねこふせん\" & Label2.Text)
         reg.SetValue("FormName", resName)
 
         ' A missing value comes back as Nothing, and a cleared "" also equals Nothing here, so
         ' either way no timer is armed.
         If reg.GetValue("timertime") = Nothing Then
+            reg.Close()
             Return
         End If
         Dim now As Date = DateTime.Now
@@ -92,9 +94,11 @@ Public Class Form6
         If JpDate > tdate Then
             Dim regClient As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\ねこふせん\" & Label2.Text, True)
             regClient.SetValue("timertime", "")
+            regClient.Close()
         Else
             Timer1.Start()
         End If
+        reg.Close()
     End Sub
 
     Private Sub この付箋を閉じるToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles この付箋を閉じるToolStripMenuItem.Click
@@ -222,9 +226,9 @@ Public Class Form6
             ToolTip1.SetToolTip(Label1, "タイマー設定時間 " & Label6.Text)
         End If
 
-        ' This is an exact match at minute resolution, so it fires only if a tick lands within the
-        ' stored minute and the stored text uses the same "yyyy/MM/dd HH:mm" format.
-        If Label5.Text = Label6.Text Then
+        ' At minute resolution, it fires in the stored minute or at the first tick after it; the
+        ' stored text uses the same "yyyy/MM/dd HH:mm" format.
+        If Label6.Text <> "" And Label5.Text >= Label6.Text Then
             Timer1.Enabled = False
 
             IsAeroEnabled()
@@ -241,6 +245,7 @@ Public Class Form6
             regClient.DeleteValue("timertime")
             MsgBox("タイマーで設定した時間が来ました。")
         End If
+        regClient.Close()
     End Sub
 
     Private Sub タイマーToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles タイマーToolStripMenuItem.Click

@@ -70,11 +70,13 @@ Public Class Form7
 
         Dim key As String = "7"
 
+        reg.Close()
         reg = Microsoft.Win32.Registry.CurrentUser.CreateSubKey( _
         "Software\ねこふせん\" & Label2.Text)
         reg.SetValue("FormName", key)
 
         If reg.GetValue("timertime") = Nothing Then
+            reg.Close()
             Exit Sub
         End If
 
@@ -91,8 +93,10 @@ Public Class Form7
             reg.DeleteValue("timertime")
         Else
             Timer1.Start()
+            reg.Close()
             Exit Sub
         End If
+        reg.Close()
     End Sub
 
     Private Sub この付箋を閉じるToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles この付箋を閉じるToolStripMenuItem.Click
@@ -224,10 +228,10 @@ Public Class Form7
             ToolTip1.SetToolTip(Label1, "タイマー設定時間 " & Label6.Text)
         End If
 
-        ' The two strings match only during the exact minute of the reminder, and the tick fires
-        ' many times in that minute. Disabling the timer and deleting the value below is what
-        ' makes the alert fire only once.
-        If Label5.Text = Label6.Text Then
+        ' The reminder's minute, or a later one when no tick landed within it, holds for many
+        ' ticks. Disabling the timer and deleting the value below is what makes the alert fire
+        ' only once.
+        If Label6.Text <> "" And Label5.Text >= Label6.Text Then
             ' The timer is stopped before the modal MsgBox because Windows Forms timers keep
             ' ticking while it is open.
             Timer1.Enabled = False
@@ -248,6 +252,7 @@ Public Class Form7
             MsgBox("タイマーで設定した時間が来ました。")
         Else
         End If
+        reg.Close()
     End Sub
 
     Private Sub タイマーToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles タイマーToolStripMenuItem.Click

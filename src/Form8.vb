@@ -48,15 +48,13 @@ Public Class Form8
         Dim c7 As New Form7
         Dim c9 As New Form9
         dai = texts + "\" & all & ".txt"
-        ' The note is read from texts\<all>.txt and then deleted; the file exists again only once
-        ' Button1 writes it back.
-        TextFile = New StreamReader(dai, System.Text.Encoding.Default)
+        ' The note is read from texts\<all>.txt, which stays until Button1 writes it anew.
+        TextFile = New StreamReader(dai, System.Text.Encoding.GetEncoding(932))
         TextBox1.Text = TextFile.ReadToEnd
         ' Label1 keeps the text as loaded, so the click can tell whether it changed and log the
         ' old version.
         Label1.Text = TextBox1.Text
         TextFile.Close()
-        File.Delete(dai)
         Dim r As RegistryKey = _
             Registry.CurrentUser.OpenSubKey("Software\ねこふせん\" & all, False)
         ' Without a saved entry for this note, c stays unset and the click opens Form2.
@@ -111,7 +109,8 @@ Public Class Form8
         End If
 
         dai = texts + "\" & all & ".txt"
-        ' Saved in code page 932, while loading uses the system default encoding.
+        File.Delete(dai)
+        ' Saved in code page 932, as it is loaded.
         TextFile = New System.IO.StreamWriter(dai, False, System.Text.Encoding.GetEncoding(&H3A4))
         TextFile.Write(TextBox1.Text)
         TextFile.Close()

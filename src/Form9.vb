@@ -124,6 +124,7 @@ Public Class Form9
         ' The Integer 9 is stored as the string "9".
         formNumber = 9
         'Confファイルに名前を送る
+        reg.Close()
         reg = Registry.CurrentUser.CreateSubKey("Software\ねこふせん" & "\" & Label2.Text)
         reg.SetValue("FormName", formNumber)
 
@@ -131,6 +132,7 @@ Public Class Form9
         'タイマータイム表示
         If reg.GetValue("timertime") = Nothing Then
             ' With no timertime stored, the timer is never started.
+            reg.Close()
             Exit Sub
         End If
 
@@ -156,6 +158,7 @@ Public Class Form9
 
 
         End If
+        reg.Close()
     End Sub
 
     Private Sub この付箋を閉じるToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles この付箋を閉じるToolStripMenuItem.Click
@@ -340,8 +343,8 @@ Public Class Form9
     End Sub
 
     ''' <summary>
-    ''' The alarm fires only when a tick's minute string equals timertime exactly. If no tick lands
-    ''' inside that minute, the timer keeps running without firing.
+    ''' The alarm fires when a tick's minute string reaches timertime, so a minute in which no tick
+    ''' landed still fires at the next tick.
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Dim reg As RegistryKey
@@ -372,7 +375,7 @@ Public Class Form9
         End If
         '日付と時間が２つともあっていたら
         '  Label5指定した日時	と Label4現在の日時
-        If Label5.Text = Label6.Text Then
+        If Label6.Text <> "" And Label5.Text >= Label6.Text Then
             '時刻を止める
             Timer1.Enabled = False
             'Aeroが無効ならTopMost
@@ -394,6 +397,7 @@ Public Class Form9
             'メッセージボックスの表示
             MsgBox("タイマーで設定した時間が来ました。")
         End If
+        reg.Close()
 
     End Sub
 

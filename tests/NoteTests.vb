@@ -78,6 +78,20 @@ Public Class NoteTests
     End Sub
 
     <Fact>
+    Public Sub ANoteLeftInTheEditorWithoutPastingComesBackAtTheNextStart()
+        Fresh()
+        Dim edited = Post("のこす", Function(m) m.白黒ねこToolStripMenuItem)
+        Click(edited, "内容の変更ToolStripMenuItem")
+
+        ' The program ends with the editor still open, and its windows go with it.
+        UI.Run(Sub() Application.OpenForms.OfType(Of Form8)().Single().Close())
+        Quit()
+        UI.Main()
+
+        Assert.Equal("のこす", Shown(Note(101)))
+    End Sub
+
+    <Fact>
     Public Sub ANotesFontIsTheOneChosenInItsFontDialog()
         Fresh()
         Dim note = Post("ふぉんと", Function(m) m.ななめねこToolStripMenuItem)
@@ -100,6 +114,19 @@ Public Class NoteTests
         Assert.False(UI.Run(Function() note.TopMost))
     End Sub
 
+    ''' <summary>Sets a note's reminder through タイマー and Form10, and answers the message that it has come.</summary>
+    Private Shared Sub Remind(ByVal note As Form, ByVal time As DateTime)
+        Click(note, "タイマーToolStripMenuItem")
+        Dim dialog = UI.Run(Function() Application.OpenForms.OfType(Of Form10)().Single())
+        Dim started = Start(Sub()
+                                dialog.DateTimePicker1.Value = time
+                                dialog.Button1.PerformClick()
+                            End Sub)
+        Answer("OK")
+        Finish(started)
+        Assert.True(UI.Run(Function() dialog.IsDisposed))
+    End Sub
+
     <Fact>
     Public Sub AReminderIsStoredAndWhenItComesTheNoteComesToTheFrontAndTellsIt()
         Fresh()
@@ -107,19 +134,24 @@ Public Class NoteTests
         Dim number = aika
         If DateTime.Now.Second > 56 Then Threading.Thread.Sleep(4000)
 
-        Click(note, "タイマーToolStripMenuItem")
-        Dim dialog = UI.Run(Function() Application.OpenForms.OfType(Of Form10)().Single())
-        Dim now = DateTime.Now
-        Dim started = Start(Sub()
-                                dialog.DateTimePicker1.Value = now
-                                dialog.Button1.PerformClick()
-                            End Sub)
-        Answer("OK")
-        Finish(started)
+        Remind(note, DateTime.Now)
 
-        Assert.True(UI.Run(Function() dialog.IsDisposed))
         Assert.True(UI.Run(Function() note.TopMost))
         Assert.Null(Key(number).GetValue("timertime"))
+    End Sub
+
+    <Fact>
+    Public Sub AReminderWhoseMinutePassedBeforeATickStillComesInEachStyle()
+        Dim main = Fresh()
+        For Each style In Styles(main)
+            Dim picked = style
+            Dim note = Post("まにあう", Function(m) picked)
+
+            Remind(note, DateTime.Now.AddMinutes(-1))
+
+            Assert.True(UI.Run(Function() note.TopMost), note.GetType().Name)
+            Assert.Null(Key(aika).GetValue("timertime"))
+        Next
     End Sub
 
     <Fact>

@@ -63,4 +63,17 @@ Public Class RestoreTests
         Assert.IsType(Of Form2)(Note(101))
     End Sub
 
+    <Fact>
+    Public Sub ANoteFileWithoutItsSubkeyIsKept()
+        Fresh()
+        Quit()
+        Stored(1, "かぎあり", 40, 2)
+        File.WriteAllText(Path.Combine(texts, "2.txt"), "かぎなし", Encoding.GetEncoding(932))
+
+        UI.Main()
+
+        Assert.Equal("かぎあり", Shown(Note(101)))
+        Assert.Equal("かぎなし", File.ReadAllText(Path.Combine(texts, "2.txt"), Encoding.GetEncoding(932)))
+    End Sub
+
 End Class
