@@ -38,6 +38,7 @@ Public Class Form8
         Else
             TextBox1.Font = New System.Drawing.Font(fname, CSng(fsize))
         End If
+        rMenu.Close()
         Form1.WindowState = FormWindowState.Minimized
         Form1.ShowInTaskbar = False
         Dim c2 As New Form2
@@ -71,6 +72,7 @@ Public Class Form8
             Form1.TextBox2.Text = CInt(r.GetValue("LocationX"))
             Form1.TextBox3.Text = CInt(r.GetValue("LocationY"))
             Form1.TextBox4.Text = CInt(r.GetValue("FormName"))
+            r.Close()
         End If
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
