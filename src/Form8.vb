@@ -38,7 +38,6 @@ Public Class Form8
         Else
             TextBox1.Font = New System.Drawing.Font(fname, CSng(fsize))
         End If
-        rMenu.Close()
         Form1.WindowState = FormWindowState.Minimized
         Form1.ShowInTaskbar = False
         Dim c2 As New Form2
