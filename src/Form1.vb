@@ -77,7 +77,7 @@ Public Class Form1
         If ログをとるToolStripMenuItem.Checked = True Then
 
             Dim path2 As String
-            path2 = loglog & "\" & "log.txt"
+            path2 = logFolder & "\" & "log.txt"
 
             ' True appends, so each post adds an entry: a line break, 開始日 with the local time,
             ' then the note text.
@@ -264,13 +264,13 @@ Public Class Form1
         End If
 
         ' Opening in append mode and writing nothing creates an empty log file.
-        If System.IO.File.Exists(loglog & "\" & "log.txt") Then
+        If System.IO.File.Exists(logFolder & "\" & "log.txt") Then
         Else
 
             '存在しなければログ用のファイルを生成する
 
             System.IO.Directory.CreateDirectory(texts)
-            Dim sw As New StreamWriter(loglog & "\" & "log.txt", True, System.Text.Encoding.GetEncoding("Shift_Jis"))
+            Dim sw As New StreamWriter(logFolder & "\" & "log.txt", True, System.Text.Encoding.GetEncoding("Shift_Jis"))
 
             sw.Close()
         End If
@@ -937,7 +937,7 @@ Public Class Form1
     Private Sub ログを見るToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ログを見るToolStripMenuItem1.Click
 
         Dim myProcess As New System.Diagnostics.ProcessStartInfo()
-        myProcess.FileName = loglog & "\" & "log.txt"
+        myProcess.FileName = logFolder & "\" & "log.txt"
         ' The "open" verb opens log.txt with whatever program the system associates with .txt
         ' files.
         myProcess.Verb = "open"
@@ -956,7 +956,7 @@ Public Class Form1
 
             Dim path2 As String
 
-            path2 = loglog & "\" & "log.txt"
+            path2 = logFolder & "\" & "log.txt"
             ' False truncates the file, and the empty write leaves it empty.
             Dim sw2 As New StreamWriter(path2, False, System.Text.Encoding.GetEncoding(932))
 
@@ -992,7 +992,7 @@ Public Class Form1
                 If myResult = DialogResult.Yes Then
                     ' True overwrites, so the prompt above is the only stop before an existing
                     ' log.txt is replaced.
-                    System.IO.File.Copy(loglog & "\" & "log.txt", FolderBrowserDialog1.SelectedPath & "\" & "log.txt", True)
+                    System.IO.File.Copy(logFolder & "\" & "log.txt", FolderBrowserDialog1.SelectedPath & "\" & "log.txt", True)
 
 
                     MsgBox("保存しました。")
@@ -1004,7 +1004,7 @@ Public Class Form1
 
             Else
 
-                System.IO.File.Copy(loglog & "\" & "log.txt", FolderBrowserDialog1.SelectedPath & "\" & "log.txt", True)
+                System.IO.File.Copy(logFolder & "\" & "log.txt", FolderBrowserDialog1.SelectedPath & "\" & "log.txt", True)
 
                 MsgBox("保存しました。")
 

@@ -13,9 +13,9 @@ Public Class Form2
 
     Private Sub Form2_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
         Dim form8 As New Form8()
-        ' count = 1 makes Form2_Load take the id from all, so set both before Form8 opens.
-        count = 1
-        all = Label2.Text
+        ' reopening = 1 makes Form2_Load take the id from noteNumber, so set both before Form8 opens.
+        reopening = 1
+        noteNumber = Label2.Text
         form8.Show()
         Me.Close()
     End Sub
@@ -33,8 +33,8 @@ Public Class Form2
                 '文字設定を反映
                 Label1.Font = New Font(fontname, CSng(fontsize))
             End If
-            If count = 1 Then
-                Label2.Text = all
+            If reopening = 1 Then
+                Label2.Text = noteNumber
             Else
                 Label2.Text = aika
             End If
@@ -119,7 +119,7 @@ Public Class Form2
         Dim fname As String = texts & "\" & Label2.Text & ".txt"
         File.Delete(fname)
         If Form1.ログをとるToolStripMenuItem.Checked = True Then
-            Dim fname2 As String = loglog & "\" & "log.txt"
+            Dim fname2 As String = logFolder & "\" & "log.txt"
             ' Code page 932 (Shift_JIS); True appends to the log.
             Dim sw As New StreamWriter(fname2, True, System.Text.Encoding.GetEncoding(932))
             Dim today As Date = DateTime.Now
@@ -153,8 +153,8 @@ Public Class Form2
 
     Private Sub Label1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.DoubleClick
         Dim form8 As New Form8()
-        count = 1
-        all = Label2.Text
+        reopening = 1
+        noteNumber = Label2.Text
         form8.Show()
         Me.Close()
     End Sub
@@ -195,8 +195,8 @@ Public Class Form2
 
     Private Sub 内容の変更ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 内容の変更ToolStripMenuItem.Click
         Dim form8 As New Form8()
-        count = 1
-        all = Label2.Text
+        reopening = 1
+        noteNumber = Label2.Text
         form8.Show()
         Me.Close()
     End Sub
@@ -240,7 +240,7 @@ Public Class Form2
         form10.Show()
 
         ' Label2.Text must hold integer text here.
-        all = CInt(Label2.Text)
+        noteNumber = CInt(Label2.Text)
         ' Form10 is shown without waiting, so the timer starts now and keeps polling the registry
         ' until timertime is written.
         Timer1.Start()

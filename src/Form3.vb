@@ -7,10 +7,10 @@ Public Class Form3
     Private mousePoint As Point 'マウスのポインタ位置記憶用
     Private Sub Form3_DoubleClick(sender As Object, e As EventArgs) Handles Me.DoubleClick
         Dim form8 As New Form8
-        ' count and all must be set before Form8 opens so it knows which note to edit.
-        count = 1
+        ' reopening and noteNumber must be set before Form8 opens so it knows which note to edit.
+        reopening = 1
 
-        all = Label2.Text
+        noteNumber = Label2.Text
         form8.Show()
         Me.Close()
     End Sub
@@ -26,10 +26,11 @@ Public Class Form3
         Else
             Label1.Font = New Font(font3, FontSize3)
         End If
-        ' count = 1 means the note is being reopened after editing, and all carries its key name.
+        ' reopening = 1 means the note is being reopened after editing, and noteNumber carries its
+        ' key name.
         ' Label2 names both the registry subkey and the text file.
-        If count = 1 Then
-            Label2.Text = all
+        If reopening = 1 Then
+            Label2.Text = noteNumber
         Else
             Label2.Text = aika
         End If
@@ -102,7 +103,7 @@ Public Class Form3
         Dim filestr As String = texts + "\" + Label2.Text + ".txt"
         File.Delete(filestr)
         If Form1.ログをとるToolStripMenuItem.Checked = True Then
-            Dim logstring As String = loglog + "\log.txt"
+            Dim logstring As String = logFolder + "\log.txt"
             Dim dt As DateTime
             ' The log is appended in code page 932.
             Dim sw As New System.IO.StreamWriter(logstring, True, System.Text.Encoding.GetEncoding(932))
@@ -135,9 +136,9 @@ Public Class Form3
     End Sub
     Private Sub Label1_DoubleClick(sender As Object, e As EventArgs) Handles Label1.DoubleClick
         Dim form8 As New Form8
-        count = 1
+        reopening = 1
 
-        all = Label2.Text
+        noteNumber = Label2.Text
         form8.Show()
         Me.Close()
     End Sub
@@ -171,9 +172,9 @@ Public Class Form3
 
     Private Sub 内容の変更ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 内容の変更ToolStripMenuItem.Click
         Dim form8 As New Form8
-        count = 1
+        reopening = 1
 
-        all = Label2.Text
+        noteNumber = Label2.Text
         form8.Show()
         Me.Close()
 
@@ -267,7 +268,7 @@ Public Class Form3
 
         Dim form10 As New Form10
         form10.Show()
-        all = Label2.Text
+        noteNumber = Label2.Text
         ' The timer re-reads the reminder from the registry on every tick, so a time set in Form10
         ' is picked up.
         Timer1.Start()

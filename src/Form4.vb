@@ -21,12 +21,12 @@ Public Class Form4
     End Sub
 
     ''' <summary>
-    ''' Form8 edits this note through all. This form closes and a new one shows the result.
+    ''' Form8 edits this note through noteNumber. This form closes and a new one shows the result.
     ''' </summary>
     Private Sub Form4_DoubleClick(sender As Object, e As EventArgs) Handles Me.DoubleClick
         Dim form8 As System.Windows.Forms.Form = New Form8
-        count = 1
-        all = Me.Label2.Text
+        reopening = 1
+        noteNumber = Me.Label2.Text
         form8.Show()
         Me.Close()
     End Sub
@@ -46,10 +46,10 @@ Public Class Form4
             Me.Label1.Font = New Font(fainame, faisize)
         End If
 
-        ' With count = 1, the note keeps the key passed in all. Otherwise it takes the key from
-        ' aika.
-        If count = 1 Then
-            Me.Label2.Text = all
+        ' With reopening = 1, the note keeps the key passed in noteNumber. Otherwise it takes the key
+        ' from aika.
+        If reopening = 1 Then
+            Me.Label2.Text = noteNumber
         Else
             Me.Label2.Text = aika
         End If
@@ -119,7 +119,7 @@ Public Class Form4
         IO.File.Delete(textss)
 
         If Form1.ログをとるToolStripMenuItem.Checked = True Then
-            Dim logdir As String = loglog & "\" & "log.txt"
+            Dim logdir As String = logFolder & "\" & "log.txt"
             ' Code page 932 is Shift_JIS. The log is appended to, not overwritten.
             Dim sw1 As New System.IO.StreamWriter(logdir, True, System.Text.Encoding.GetEncoding(932))
             Dim date1 As Date = DateTime.Now
@@ -136,8 +136,8 @@ Public Class Form4
 
     Private Sub Label1_DoubleClick(sender As Object, e As EventArgs) Handles Label1.DoubleClick
         Dim form8 As Form = New Form8
-        count = 1
-        all = Me.Label2.Text
+        reopening = 1
+        noteNumber = Me.Label2.Text
         form8.Show()
 
         Me.Close()
@@ -185,8 +185,8 @@ Public Class Form4
 
     Private Sub 内容の変更ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 内容の変更ToolStripMenuItem.Click
         Dim form8 As System.Windows.Forms.Form = New Form8
-        count = 1
-        all = Me.Label2.Text
+        reopening = 1
+        noteNumber = Me.Label2.Text
         form8.Show()
         Me.Close()
 
@@ -259,7 +259,7 @@ Public Class Form4
     Private Sub タイマーToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles タイマーToolStripMenuItem.Click
         Dim form10 As Form = New Form10
         form10.Show()
-        all = Me.Label2.Text
+        noteNumber = Me.Label2.Text
         Me.Timer1.Start()
     End Sub
 End Class

@@ -18,8 +18,8 @@ Public Class Form5
 
     Private Sub Form5_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
         Dim f8 As New Form8
-        count = 1
-        all = Label2.Text
+        reopening = 1
+        noteNumber = Label2.Text
         f8.Show()
         Me.Close()
     End Sub
@@ -45,8 +45,8 @@ Public Class Form5
 
         ' Label2 holds the note's id (registry subkey and file name). It must be set before
         ' Location is assigned below, because LocationChanged saves under this id.
-        If count = 1 Then
-            Label2.Text = all
+        If reopening = 1 Then
+            Label2.Text = noteNumber
         Else
             Label2.Text = aika
         End If
@@ -127,7 +127,7 @@ Public Class Form5
         '''''もしログをとるにチェックがあったら以下を実行する
         If Form1.ログをとるToolStripMenuItem.Checked = True Then
 
-            Dim ファイル名 As String = loglog + "\" + "log.txt"
+            Dim ファイル名 As String = logFolder + "\" + "log.txt"
 
             ' Appends to the log in code page 932 (Shift_JIS).
             Dim log As New System.IO.StreamWriter(ファイル名, True, System.Text.Encoding.GetEncoding(932))
@@ -171,8 +171,8 @@ Public Class Form5
 
     Private Sub Label1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.DoubleClick
         Dim f8 As New Form8
-        count = 1
-        all = Label2.Text
+        reopening = 1
+        noteNumber = Label2.Text
         f8.Show()
         Me.Close()
     End Sub
@@ -210,8 +210,8 @@ Public Class Form5
     Private Sub 内容の変更ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 内容の変更ToolStripMenuItem.Click
 
         Dim f8 As New Form8
-        count = 1
-        all = Label2.Text
+        reopening = 1
+        noteNumber = Label2.Text
         f8.Show()
         Me.Close()
     End Sub
@@ -301,7 +301,7 @@ Public Class Form5
 
         Dim f10 As New Form10
         f10.Show()
-        all = Label2.Text
+        noteNumber = Label2.Text
         ' Restarted so the tooltip and alarm pick up a time set in Form10.
         Timer1.Start()
     End Sub

@@ -19,10 +19,10 @@ Public Class Form6
 
     Private Sub Form6_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
         Dim k As New Form8()
-        ' The key name is passed through all with count = 1, the same pair Load reads to pick the
-        ' key.
-        count = 1
-        all = Label2.Text
+        ' The key name is passed through noteNumber with reopening = 1, the same pair Load reads to
+        ' pick the key.
+        reopening = 1
+        noteNumber = Label2.Text
         k.Show()
         Me.Close()
     End Sub
@@ -40,8 +40,8 @@ Public Class Form6
         End If
         ' Label2 holds the note's key name and must be set before any registry path below is built
         ' from it.
-        If count = 1 Then
-            Label2.Text = all
+        If reopening = 1 Then
+            Label2.Text = noteNumber
         Else
             Label2.Text = aika
         End If
@@ -106,7 +106,7 @@ Public Class Form6
         IO.File.Delete(file)
 
         If Form1.ログをとるToolStripMenuItem.Checked = True Then
-            Dim tname As String = loglog & "\log.txt"
+            Dim tname As String = logFolder & "\log.txt"
             Dim log As IO.StreamWriter
             ' Code page 932 is Shift_JIS, and the log is appended to, not overwritten.
             log = New IO.StreamWriter(tname, True, System.Text.Encoding.GetEncoding(932))
@@ -140,8 +140,8 @@ Public Class Form6
 
     Private Sub Label1_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label1.DoubleClick
         Dim k As New Form8()
-        count = 1
-        all = Label2.Text
+        reopening = 1
+        noteNumber = Label2.Text
         k.Show()
         Me.Close()
     End Sub
@@ -174,8 +174,8 @@ Public Class Form6
 
     Private Sub 内容の変更ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 内容の変更ToolStripMenuItem.Click
         Dim k As New Form8()
-        count = 1
-        all = Label2.Text
+        reopening = 1
+        noteNumber = Label2.Text
         k.Show()
         Me.Close()
 
@@ -251,7 +251,7 @@ Public Class Form6
     Private Sub タイマーToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles タイマーToolStripMenuItem.Click
         Dim f10 As New Form10
         f10.Show()
-        all = Label2.Text
+        noteNumber = Label2.Text
         Timer1.Start()
     End Sub
 End Class

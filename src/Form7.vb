@@ -11,8 +11,8 @@ Public Class Form7
 
     Private Sub Form7_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
         Dim form8 As New Form8
-        count = 1
-        all = Label2.Text
+        reopening = 1
+        noteNumber = Label2.Text
         form8.Show()
         Me.Close()
     End Sub
@@ -31,10 +31,10 @@ Public Class Form7
             Label1.Font = New System.Drawing.Font(fonttext, CSng(fontsize))
         End If
 
-        ' When count is 1, the note id comes from all, which is set before reopening after an
-        ' edit. Otherwise it comes from aika.
-        If count = 1 Then
-            Label2.Text = all
+        ' When reopening is 1, the note id comes from noteNumber, which is set before reopening
+        ' after an edit. Otherwise it comes from aika.
+        If reopening = 1 Then
+            Label2.Text = noteNumber
         Else
             Label2.Text = aika
         End If
@@ -108,7 +108,7 @@ Public Class Form7
         ' The log is written before the subkey is deleted and the form closes, while Label1 still
         ' holds the note text.
         If Form1.ログをとるToolStripMenuItem.Checked = True Then
-            Dim logfilename As String = loglog & "\log.txt"
+            Dim logfilename As String = logFolder & "\log.txt"
             ' The log is opened in append mode with code page 932.
             Dim swE As New System.IO.StreamWriter(logfilename, True, System.Text.Encoding.GetEncoding(932))
             Dim now As DateTime = DateTime.Now
@@ -125,8 +125,8 @@ Public Class Form7
 
     Private Sub Label1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.DoubleClick
         Dim form8 As New Form8
-        count = 1
-        all = Label2.Text
+        reopening = 1
+        noteNumber = Label2.Text
         form8.Show()
         Me.Close()
     End Sub
@@ -177,8 +177,8 @@ Public Class Form7
 
     Private Sub 内容の変更ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 内容の変更ToolStripMenuItem.Click
         Dim form8 As New Form8
-        count = 1
-        all = Label2.Text
+        reopening = 1
+        noteNumber = Label2.Text
         form8.Show()
         Me.Close()
     End Sub
@@ -259,7 +259,7 @@ Public Class Form7
         Dim form10 As New Form10
 
         form10.Show()
-        all = Label2.Text
+        noteNumber = Label2.Text
         ' The timer starts right away, and each tick rereads timertime, so it picks up the time
         ' that Form10 stores.
         Timer1.Start()

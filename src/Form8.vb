@@ -12,7 +12,7 @@ Public Class Form8
         AddHandler Me.MouseDown, AddressOf Form8_MouseDown
     End Sub
     Private Sub Form8_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        count = 0
+        reopening = 0
     End Sub
     Private Sub Form8_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
@@ -47,8 +47,8 @@ Public Class Form8
         Dim c6 As New Form6
         Dim c7 As New Form7
         Dim c9 As New Form9
-        dai = texts + "\" & all & ".txt"
-        ' The note is read from texts\<all>.txt, which stays until Button1 writes it anew.
+        dai = texts + "\" & noteNumber & ".txt"
+        ' The note is read from texts\<noteNumber>.txt, which stays until Button1 writes it anew.
         TextFile = New StreamReader(dai, System.Text.Encoding.GetEncoding(932))
         TextBox1.Text = TextFile.ReadToEnd
         ' Label1 keeps the text as loaded, so the click can tell whether it changed and log the
@@ -56,7 +56,7 @@ Public Class Form8
         Label1.Text = TextBox1.Text
         TextFile.Close()
         Dim r As RegistryKey = _
-            Registry.CurrentUser.OpenSubKey("Software\ねこふせん\" & all, False)
+            Registry.CurrentUser.OpenSubKey("Software\ねこふせん\" & noteNumber, False)
         ' Without a saved entry for this note, c stays unset and the click opens Form2.
         If r Is Nothing Then
             Exit Sub
@@ -109,7 +109,7 @@ Public Class Form8
             c2.Show()
         End If
 
-        dai = texts + "\" & all & ".txt"
+        dai = texts + "\" & noteNumber & ".txt"
         File.Delete(dai)
         ' Saved in code page 932, as it is loaded.
         TextFile = New System.IO.StreamWriter(dai, False, System.Text.Encoding.GetEncoding(&H3A4))
@@ -118,7 +118,7 @@ Public Class Form8
         If Form1.ログをとるToolStripMenuItem.Checked And newmemo = True Then
             Dim LogFile As StreamWriter
             Dim llf As String
-            llf = loglog + "\log.txt"
+            llf = logFolder + "\log.txt"
             LogFile = New StreamWriter(llf, True, System.Text.Encoding.GetEncoding(&H3A4))
             Dim a As Date = Date.Now ' 現在の日付を取得する
             ' Each entry is a blank line, "変更日" with the time, then the old and new text under

@@ -32,9 +32,9 @@ Public Class Form9
         'Form8を表示
         Dim suutijuuji As Form8 = New Form8
         'カウントを１に
-        count = 1
+        reopening = 1
         '付箋のナンバーを送る
-        all = Label2.Text
+        noteNumber = Label2.Text
         'Form8へ表示
         suutijuuji.Show()
 
@@ -66,8 +66,8 @@ Public Class Form9
         End If
 
         'ナンバリング
-        If count = 1 Then
-            Label2.Text = all
+        If reopening = 1 Then
+            Label2.Text = noteNumber
 
         Else
             Label2.Text = aika
@@ -174,7 +174,7 @@ Public Class Form9
 
 
             '書き込むファイルが既に存在している場合は、追加書き込みする
-            Dim path As String = loglog & "\" & "log.txt"
+            Dim path As String = logFolder & "\" & "log.txt"
 
             '時刻の取得
             Dim dt As DateTime
@@ -211,9 +211,9 @@ Public Class Form9
         'Form8を表示
         Dim suutijuuji As Form8 = New Form8
         'カウントを１に
-        count = 1
+        reopening = 1
         '付箋のナンバーを送る
-        all = Label2.Text
+        noteNumber = Label2.Text
         'Form8へ表示
         suutijuuji.Show()
 
@@ -284,9 +284,9 @@ Public Class Form9
         'Form8を表示
         Dim suutijuuji As Form8 = New Form8
         'カウントを１に
-        count = 1
+        reopening = 1
         '付箋のナンバーを送る
-        all = Label2.Text
+        noteNumber = Label2.Text
         'Form8へ表示
         suutijuuji.Show()
 
@@ -413,7 +413,7 @@ Public Class Form9
 
 
         'Form10にラベルの数字(ナンバリング)を渡す
-        all = Label2.Text
+        noteNumber = Label2.Text
 
 
         'タイマーを開始

@@ -12,11 +12,11 @@ Module Module1
     '最後に貼った付箋の番号
     Public aika As Integer
     '編集・タイマー対象の付箋の番号と、既存の付箋を開き直すときの印(1)
-    Public all As Integer
-    Public count As Integer
+    Public noteNumber As Integer
+    Public reopening As Integer
 
     Public texts As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "texts")
-    Public loglog As String = My.Application.Info.DirectoryPath
+    Public logFolder As String = My.Application.Info.DirectoryPath
     Public Pictures As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "Pictures")
 
     Public fPath As String

@@ -60,13 +60,13 @@ Public Class MainMenuTests
                    End Sub
 
         save(Nothing)
-        Assert.Equal(File.ReadAllBytes(Path.Combine(loglog, "log.txt")), File.ReadAllBytes(copy))
+        Assert.Equal(File.ReadAllBytes(Path.Combine(logFolder, "log.txt")), File.ReadAllBytes(copy))
 
         File.WriteAllText(copy, "old")
         save("No")
         Assert.Equal("old", File.ReadAllText(copy))
         save("Yes")
-        Assert.Equal(File.ReadAllBytes(Path.Combine(loglog, "log.txt")), File.ReadAllBytes(copy))
+        Assert.Equal(File.ReadAllBytes(Path.Combine(logFolder, "log.txt")), File.ReadAllBytes(copy))
     End Sub
 
     <Fact>

@@ -109,7 +109,7 @@ Module UI
             End Sub)
         Quit()
         If Directory.Exists(texts) Then Directory.Delete(texts, True)
-        File.Delete(Path.Combine(loglog, "log.txt"))
+        File.Delete(Path.Combine(logFolder, "log.txt"))
         ' The key itself stays: the program holds it open in Module1.regkey.
         Dim root = Registry.CurrentUser.CreateSubKey("Software\ねこふせん")
         For Each name In root.GetSubKeyNames()
@@ -175,7 +175,7 @@ Module UI
     End Function
 
     Public Function Log() As String
-        Return File.ReadAllText(Path.Combine(loglog, "log.txt"), Text.Encoding.GetEncoding(932))
+        Return File.ReadAllText(Path.Combine(logFolder, "log.txt"), Text.Encoding.GetEncoding(932))
     End Function
 
     Public Sub Logging(ByVal main As Form1, ByVal value As Boolean)
