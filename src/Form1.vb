@@ -296,7 +296,7 @@ Public Class Form1
 
             fPath = Label2.Text
 
-            Dim keyy As String
+            Dim subKeyName As String
 
             'レジストリに書き込み
             Dim runKey As RegistryKey = _
@@ -312,8 +312,8 @@ Public Class Form1
             '全てのサブキーの取得
             Dim subKeys As String() = Module1.regkey.GetSubKeyNames()
 
-            For Each keyy In subKeys
-                ListBox2.Items.Add(keyy)
+            For Each subKeyName In subKeys
+                ListBox2.Items.Add(subKeyName)
             Next
 
             If System.IO.Directory.Exists(texts) Then
@@ -326,7 +326,7 @@ Public Class Form1
                 Dim fileEntries As String() = Directory.GetFiles(texts, fileName, SearchOption.AllDirectories)
                 ListBox1.Items.AddRange(fileEntries)
                 '指定されたディレクトリ内にある直下のフォルダ名もファイル名もふくめて
-                'ListBox1.Items에 넣는다
+                'ListBox1.Itemsに入れる
 
                 'ファイル数を取得します。
                 Dim fileCount As Integer = ListBox1.Items.Count
@@ -346,61 +346,61 @@ Public Class Form1
                     Dim Form9 As New Form9
 
 
-                    Dim textsss As String
+                    Dim textPath As String
 
                     ' Exit Sub here, or on a missing subkey, stops restoring all remaining notes
                     ' and also skips minimising the window.
-                    textsss = ListBox1.Items.Item(index)
+                    textPath = ListBox1.Items.Item(index)
                     'index=0からlistbox1.items.itemの最後の数だけまわす(アイテムの数だけ)
-                    If (Not File.Exists(textsss)) Then
-                        'もしtextsssが見つからないとき抜ける
+                    If (Not File.Exists(textPath)) Then
+                        'もしtextPathが見つからないとき抜ける
                         Exit Sub
                     End If
 
                     '指定したパスにファイルが存在しない場合は抜ける
 
-                    Dim filereader As New StreamReader(textsss, System.Text.Encoding.GetEncoding(932))
+                    Dim filereader As New StreamReader(textPath, System.Text.Encoding.GetEncoding(932))
 
                     'ファイルからTextBox1に読み込む
                     TextBox1.Text = filereader.ReadToEnd()
                     filereader.Close()
 
-                    Dim ryo7 As String
+                    Dim oldKeyName As String
 
                     Try
 
                         ' When there are more files than subkeys, the index is out of range and
                         ' subkey "0" is tried instead.
-                        ryo7 = ListBox2.Items(index)
+                        oldKeyName = ListBox2.Items(index)
 
                     Catch ex As Exception
 
-                        ryo7 = 0
+                        oldKeyName = 0
 
                     End Try
 
-                    Dim writerer2 As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\ねこふせん" & "\" & ryo7, False)
+                    Dim oldKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\ねこふせん" & "\" & oldKeyName, False)
 
-                    If writerer2 Is Nothing Then
+                    If oldKey Is Nothing Then
 
                         Exit Sub
                     End If
 
                     ' From here the text lives only in TextBox1 until it is rewritten under the
                     ' new number below.
-                    File.Delete(textsss)
+                    File.Delete(textPath)
 
                     ' The hidden TextBox2 to TextBox5 carry the values across the delete. A
                     ' missing LocationX, LocationY or FormName becomes 0.
-                    TextBox2.Text = CType(writerer2.GetValue("LocationX"), Integer)
-                    TextBox3.Text = CType(writerer2.GetValue("LocationY"), Integer)
-                    TextBox4.Text = CType(writerer2.GetValue("FormName"), Integer)
+                    TextBox2.Text = CType(oldKey.GetValue("LocationX"), Integer)
+                    TextBox3.Text = CType(oldKey.GetValue("LocationY"), Integer)
+                    TextBox4.Text = CType(oldKey.GetValue("FormName"), Integer)
 
                     ' A missing timertime is carried over as an empty string.
-                    If writerer2.GetValue("timertime") = Nothing Then
+                    If oldKey.GetValue("timertime") = Nothing Then
                         TextBox5.Text = ""
                     Else
-                        TextBox5.Text = CType(writerer2.GetValue("timertime"), String)
+                        TextBox5.Text = CType(oldKey.GetValue("timertime"), String)
                     End If
 
 
@@ -422,7 +422,7 @@ Public Class Form1
 
                     '今までのレジストリに書き込まれた(Creatsubkey<-っぽいこと)するやつ削除
 
-                    Registry.CurrentUser.DeleteSubKeyTree("Software\ねこふせん" & "\" & ryo7)
+                    Registry.CurrentUser.DeleteSubKeyTree("Software\ねこふせん" & "\" & oldKeyName)
 
 
                     Dim savePath As String
@@ -505,7 +505,7 @@ Public Class Form1
             'When the form gets the MouseHover
             Me.Show()
 
-            Dim keyy As String
+            Dim subKeyName As String
 
             'レジストリに書き込み
             Dim runKey As RegistryKey = _
@@ -519,8 +519,8 @@ Public Class Form1
             '全てのサブキーの取得
             Dim subKeys As String() = Module1.regkey.GetSubKeyNames()
 
-            For Each keyy In subKeys
-                ListBox2.Items.Add(keyy)
+            For Each subKeyName In subKeys
+                ListBox2.Items.Add(subKeyName)
             Next
 
             If System.IO.Directory.Exists(texts) Then
@@ -531,7 +531,7 @@ Public Class Form1
                 Dim fileEntries As String() = Directory.GetFiles(texts, fileName, SearchOption.AllDirectories)
                 ListBox1.Items.AddRange(fileEntries)
                 '指定されたディレクトリ内にある直下のフォルダ名もファイル名もふくめて
-                'ListBox1.Items에 넣는다
+                'ListBox1.Itemsに入れる
 
                 'ファイル数を取得します。
                 Dim fileCount As Integer = ListBox1.Items.Count
@@ -547,52 +547,52 @@ Public Class Form1
                     Dim Form7 As New Form7
                     Dim Form9 As New Form9
 
-                    Dim textsss As String
+                    Dim textPath As String
 
-                    textsss = ListBox1.Items.Item(index)
+                    textPath = ListBox1.Items.Item(index)
                     'index=0からlistbox1.items.itemの最後の数だけまわす(アイテムの数だけ)
-                    If (Not File.Exists(textsss)) Then
-                        'もしtextsssが見つからないとき抜ける
+                    If (Not File.Exists(textPath)) Then
+                        'もしtextPathが見つからないとき抜ける
                         Exit Sub
                     End If
 
                     '指定したパスにファイルが存在しない場合は抜ける
 
-                    Dim filereader As New StreamReader(textsss, System.Text.Encoding.GetEncoding(932))
+                    Dim filereader As New StreamReader(textPath, System.Text.Encoding.GetEncoding(932))
 
                     'ファイルからTextBox1に読み込む
                     TextBox1.Text = filereader.ReadToEnd()
                     filereader.Close()
 
-                    Dim ryo7 As String
+                    Dim oldKeyName As String
 
                     Try
 
-                        ryo7 = ListBox2.Items(index)
+                        oldKeyName = ListBox2.Items(index)
 
                     Catch ex As Exception
 
-                        ryo7 = 0
+                        oldKeyName = 0
 
                     End Try
 
-                    Dim writerer2 As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\ねこふせん" & "\" & ryo7, False)
+                    Dim oldKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\ねこふせん" & "\" & oldKeyName, False)
 
-                    If writerer2 Is Nothing Then
+                    If oldKey Is Nothing Then
 
                         Exit Sub
                     End If
 
-                    File.Delete(textsss)
+                    File.Delete(textPath)
 
-                    TextBox2.Text = CType(writerer2.GetValue("LocationX"), Integer)
-                    TextBox3.Text = CType(writerer2.GetValue("LocationY"), Integer)
-                    TextBox4.Text = CType(writerer2.GetValue("FormName"), Integer)
+                    TextBox2.Text = CType(oldKey.GetValue("LocationX"), Integer)
+                    TextBox3.Text = CType(oldKey.GetValue("LocationY"), Integer)
+                    TextBox4.Text = CType(oldKey.GetValue("FormName"), Integer)
 
-                    If writerer2.GetValue("timertime") = Nothing Then
+                    If oldKey.GetValue("timertime") = Nothing Then
                         TextBox5.Text = ""
                     Else
-                        TextBox5.Text = CType(writerer2.GetValue("timertime"), String)
+                        TextBox5.Text = CType(oldKey.GetValue("timertime"), String)
                     End If
 
 
@@ -611,7 +611,7 @@ Public Class Form1
 
                     '今までのレジストリに書き込まれた(Creatsubkey<-っぽいこと)するやつ削除
 
-                    Registry.CurrentUser.DeleteSubKeyTree("Software\ねこふせん" & "\" & ryo7)
+                    Registry.CurrentUser.DeleteSubKeyTree("Software\ねこふせん" & "\" & oldKeyName)
 
 
                     Dim savePath As String
