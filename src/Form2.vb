@@ -61,7 +61,7 @@ Public Class Form2
         reg.SetValue("FormName", formName)
 
         '再起動対処
-        Dim sf2 As String
+        Dim timertime As String
         ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
 
         Call IsAeroEnabled()
@@ -97,10 +97,10 @@ Public Class Form2
         Dim nowtime As Date
         nowtime = Date.Now
         timenow = nowtime.ToString("yyyy/MM/dd HH:mm")
-        sf2 = CStr(reg.GetValue("timertime"))
+        timertime = CStr(reg.GetValue("timertime"))
         ' Both sides use the fixed-width "yyyy/MM/dd HH:mm" form, so string order matches time
         ' order; a reminder time already passed is cleared instead of started.
-        If timenow > sf2 Then
+        If timenow > timertime Then
             Dim registryKey As Microsoft.Win32.RegistryKey
             registryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey( _
                 "Software\ねこふせん\" & Label2.Text, True)

@@ -19,12 +19,12 @@ Public Class Form3
 
         Dim regkey As Microsoft.Win32.RegistryKey
         regkey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\ねこふせん", True) '書き込みが可能かチェック
-        Dim font3 As String = regkey.GetValue("fontname")
+        Dim fontname As String = regkey.GetValue("fontname")
 
-        Dim FontSize3 As String = regkey.GetValue("fontsize")
-        If font3 = "" Then
+        Dim fontsize As String = regkey.GetValue("fontsize")
+        If fontname = "" Then
         Else
-            Label1.Font = New Font(font3, FontSize3)
+            Label1.Font = New Font(fontname, fontsize)
         End If
         ' reopening = 1 means the note is being reopened after editing, and noteNumber carries its
         ' key name.
@@ -50,16 +50,16 @@ Public Class Form3
         If IsAeroEnabled() Then
             SetWindowPos(Me.Handle, 1, 0, 0, 0, 0, 19)
         Else
-            Const FormName3 As String = "Program Manager" 'デスクトップを表示しているウィンドウ
-            Dim hWnd3 As IntPtr
-            hWnd3 = FindWindow(Nothing, FormName3)
-            Dim hWnd As IntPtr = FindWindow("WorkerW", Nothing)
+            Const progManTitle As String = "Program Manager" 'デスクトップを表示しているウィンドウ
+            Dim handleProgMan As IntPtr
+            handleProgMan = FindWindow(Nothing, progManTitle)
+            Dim handleDesktop As IntPtr = FindWindow("WorkerW", Nothing)
             ' The note becomes a child of whichever desktop window is visible, so it stays on the
             ' desktop layer.
-            If IsWindowVisible(hWnd) = 0 Then
-                SetParent(Me.Handle, hWnd3)
+            If IsWindowVisible(handleDesktop) = 0 Then
+                SetParent(Me.Handle, handleProgMan)
             Else
-                SetParent(Me.Handle, hWnd)
+                SetParent(Me.Handle, handleDesktop)
             End If
         End If
 
@@ -76,17 +76,17 @@ Public Class Form3
         End If
 
         Dim dt As Date
-        Dim y As String
+        Dim timenow As String
         dt = DateTime.Now
 
-        y = dt.ToString("yyyy/MM/dd HH:mm")
+        timenow = dt.ToString("yyyy/MM/dd HH:mm")
         Dim timertime As String
 
         timertime = reg.GetValue("timertime")
         ' Both sides use the zero-padded "yyyy/MM/dd HH:mm" form, so string order matches time
         ' order. For example, "2024/03/05 09:30" sorts after "2024/03/05 09:05". A reminder
         ' already in the past is dropped instead of started.
-        If y > timertime Then
+        If timenow > timertime Then
             reg.DeleteValue("timertime")
 
         Else
@@ -115,8 +115,8 @@ Public Class Form3
         Else
         End If
 
-        Dim textfile As String = "Software\" + "ねこふせん\" + Label2.Text
-        Registry.CurrentUser.DeleteSubKeyTree(textfile)
+        Dim keyPath As String = "Software\" + "ねこふせん\" + Label2.Text
+        Registry.CurrentUser.DeleteSubKeyTree(keyPath)
         Me.Close()
     End Sub
 
@@ -202,14 +202,14 @@ Public Class Form3
 
         Else
             Me.TopMost = False
-            Const FormName3 As String = "Program Manager" 'デスクトップを表示しているウィンドウ
-            Dim hWnd3 As IntPtr
-            hWnd3 = FindWindow(Nothing, FormName3)
-            Dim hWnd2 As IntPtr = FindWindow("WorkerW", Nothing)
-            If IsWindowVisible(hWnd2) = 0 Then
-                SetParent(Me.Handle, hWnd3)
+            Const progManTitle As String = "Program Manager" 'デスクトップを表示しているウィンドウ
+            Dim handleProgMan As IntPtr
+            handleProgMan = FindWindow(Nothing, progManTitle)
+            Dim handleDesktop As IntPtr = FindWindow("WorkerW", Nothing)
+            If IsWindowVisible(handleDesktop) = 0 Then
+                SetParent(Me.Handle, handleProgMan)
             Else
-                SetParent(Me.Handle, hWnd2)
+                SetParent(Me.Handle, handleDesktop)
             End If
         End If
 
@@ -223,11 +223,11 @@ Public Class Form3
         regkey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\ねこふせん\" & Label2.Text, True) '書き込みが可能かチェック
 
         Dim dt As Date
-        Dim y As String
+        Dim timenow As String
         dt = DateTime.Now
 
-        y = dt.ToString("yyyy/MM/dd HH:mm")
-        Label5.Text = y
+        timenow = dt.ToString("yyyy/MM/dd HH:mm")
+        Label5.Text = timenow
         Dim timertime As String
 
         timertime = regkey.GetValue("timertime")

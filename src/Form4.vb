@@ -33,17 +33,17 @@ Public Class Form4
 
     Private Sub Form4_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim formname As String
-        Dim fainame As String
-        Dim faisize As String
+        Dim fontname As String
+        Dim fontsize As String
 
         ToolTip1 = New ToolTip(Me.components)
 
-        Dim rrg As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\ねこふせん", True)
-        fainame = rrg.GetValue("fontname")
-        faisize = rrg.GetValue("fontsize")
-        If fainame = "" Then
+        Dim regSetting As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\ねこふせん", True)
+        fontname = regSetting.GetValue("fontname")
+        fontsize = regSetting.GetValue("fontsize")
+        If fontname = "" Then
         Else
-            Me.Label1.Font = New Font(fainame, faisize)
+            Me.Label1.Font = New Font(fontname, fontsize)
         End If
 
         ' With reopening = 1, the note keeps the key passed in noteNumber. Otherwise it takes the key
@@ -78,13 +78,13 @@ Public Class Form4
         Else
             ' Without Aero, the note is parented to the desktop window so it stays behind other
             ' windows. WorkerW is used when it is visible, and Program Manager otherwise.
-            Dim handle As IntPtr = FindWindow(Nothing, "Program Manager")
-            Dim handleB As IntPtr = FindWindow("WorkerW", Nothing)
+            Dim handleProgMan As IntPtr = FindWindow(Nothing, "Program Manager")
+            Dim handleDesktop As IntPtr = FindWindow("WorkerW", Nothing)
 
-            If IsWindowVisible(handleB) = 0 Then
-                SetParent(Me.Handle, handle)
+            If IsWindowVisible(handleDesktop) = 0 Then
+                SetParent(Me.Handle, handleProgMan)
             Else
-                SetParent(Me.Handle, handleB)
+                SetParent(Me.Handle, handleDesktop)
             End If
         End If
 
@@ -101,10 +101,10 @@ Public Class Form4
 
         Dim date1 As Date = DateTime.Now
         Dim now As String = date1.ToString("yyyy/MM/dd HH:mm")
-        Dim now1 As String = reg.GetValue("timertime")
+        Dim timertime As String = reg.GetValue("timertime")
         ' Both sides use the fixed-width "yyyy/MM/dd HH:mm" format, so comparing them as text
         ' follows time order. For example, "09:59" sorts before "10:00".
-        If now > now1 Then
+        If now > timertime Then
             reg.DeleteValue("timertime")
         Else
             Timer1.Start()
@@ -115,8 +115,8 @@ Public Class Form4
 
     Private Sub この付箋を閉じるToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles この付箋を閉じるToolStripMenuItem.Click
 
-        Dim textss As String = texts & "\" & Me.Label2.Text & ".txt"
-        IO.File.Delete(textss)
+        Dim fname As String = texts & "\" & Me.Label2.Text & ".txt"
+        IO.File.Delete(fname)
 
         If Form1.ログをとるToolStripMenuItem.Checked = True Then
             Dim logdir As String = logFolder & "\" & "log.txt"
@@ -209,13 +209,13 @@ Public Class Form4
             Me.TopMost = False
         Else
             Me.TopMost = False
-            Dim handle As IntPtr = FindWindow(Nothing, "Program Manager")
-            Dim handleB As IntPtr = FindWindow("WorkerW", Nothing)
+            Dim handleProgMan As IntPtr = FindWindow(Nothing, "Program Manager")
+            Dim handleDesktop As IntPtr = FindWindow("WorkerW", Nothing)
 
-            If IsWindowVisible(handleB) = 0 Then
-                SetParent(Me.Handle, handle)
+            If IsWindowVisible(handleDesktop) = 0 Then
+                SetParent(Me.Handle, handleProgMan)
             Else
-                SetParent(Me.Handle, handleB)
+                SetParent(Me.Handle, handleDesktop)
             End If
         End If
     End Sub

@@ -28,18 +28,18 @@ Public Class Form5
         ToolTip1 = New ToolTip(Me.components)
 
         Dim formNum As String
-        Dim val1 As String
-        Dim val2 As String
-        Dim system As RegistryKey
-        system = Registry.CurrentUser.OpenSubKey("Software\ねこふせん", True)
-        val1 = system.GetValue("fontname")
-        val2 = system.GetValue("fontsize")
+        Dim fontname As String
+        Dim fontsize As String
+        Dim regSetting As RegistryKey
+        regSetting = Registry.CurrentUser.OpenSubKey("Software\ねこふせん", True)
+        fontname = regSetting.GetValue("fontname")
+        fontsize = regSetting.GetValue("fontsize")
 
 
-        If val1 = "" Then
+        If fontname = "" Then
         Else
-            ' Keeps the designer font when no font name is stored. val2 is converted to the size.
-            Label1.Font = New Font(val1, val2)
+            ' Keeps the designer font when no font name is stored. fontsize is converted to the size.
+            Label1.Font = New Font(fontname, fontsize)
         End If
 
 
@@ -71,13 +71,13 @@ Public Class Form5
         Else
             ' Without Aero, the note is parented to the desktop window so it stays beneath other
             ' windows. WorkerW is used when visible, otherwise Program Manager.
-            Dim ハンドル1 As IntPtr = FindWindow(Nothing, "Program Manager")
-            Dim ハンドル3 As IntPtr = FindWindow("WorkerW", Nothing)
+            Dim handleProgMan As IntPtr = FindWindow(Nothing, "Program Manager")
+            Dim handleDesktop As IntPtr = FindWindow("WorkerW", Nothing)
 
-            If IsWindowVisible(ハンドル3) = 0 Then
-                SetParent(Me.Handle, ハンドル1)
+            If IsWindowVisible(handleDesktop) = 0 Then
+                SetParent(Me.Handle, handleProgMan)
             Else
-                SetParent(Me.Handle, ハンドル3)
+                SetParent(Me.Handle, handleDesktop)
             End If
         End If
 
@@ -241,13 +241,13 @@ Public Class Form5
 
         Else
             TopMost = False
-            Dim ハンドル1 As IntPtr = FindWindow(Nothing, "Program Manager")
-            Dim ハンドル3 As IntPtr = FindWindow("WorkerW", Nothing)
+            Dim handleProgMan As IntPtr = FindWindow(Nothing, "Program Manager")
+            Dim handleDesktop As IntPtr = FindWindow("WorkerW", Nothing)
 
-            If IsWindowVisible(ハンドル3) = 0 Then
-                SetParent(Me.Handle, ハンドル1)
+            If IsWindowVisible(handleDesktop) = 0 Then
+                SetParent(Me.Handle, handleProgMan)
             Else
-                SetParent(Me.Handle, ハンドル3)
+                SetParent(Me.Handle, handleDesktop)
             End If
 
         End If
@@ -257,12 +257,12 @@ Public Class Form5
 
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        Dim system As RegistryKey
-        system = Registry.CurrentUser.OpenSubKey("Software\ねこふせん\" + Label2.Text, True)
+        Dim registryKey As RegistryKey
+        registryKey = Registry.CurrentUser.OpenSubKey("Software\ねこふせん\" + Label2.Text, True)
 
         Dim now As String = Date.Now.ToString("yyyy/MM/dd HH:mm")
         Label5.Text = now
-        Label6.Text = system.GetValue("timertime")
+        Label6.Text = registryKey.GetValue("timertime")
 
         If Label6.Text = "" Then
         Else
@@ -289,10 +289,10 @@ Public Class Form5
 
             ' Removing the value keeps the next load from restarting the timer for a time already
             ' shown.
-            system.DeleteValue("timertime")
+            registryKey.DeleteValue("timertime")
             MsgBox("タイマーで設定した時間が来ました。")
         End If
-        system.Close()
+        registryKey.Close()
 
     End Sub
 

@@ -18,19 +18,19 @@ Public Class Form6
     End Sub
 
     Private Sub Form6_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
-        Dim k As New Form8()
+        Dim form8 As New Form8()
         ' The key name is passed through noteNumber with reopening = 1, the same pair Load reads to
         ' pick the key.
         reopening = 1
         noteNumber = Label2.Text
-        k.Show()
+        form8.Show()
         Me.Close()
     End Sub
 
     Private Sub Form6_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ToolTip1 = New ToolTip(components)
         Dim fontname, fontsize As String
-        Dim resName As String
+        Dim formName As String
         Dim clientKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\ねこふせん", True)
         fontname = CType(clientKey.GetValue("fontname"), String)
         fontsize = CType(clientKey.GetValue("fontsize"), String)
@@ -73,10 +73,10 @@ Public Class Form6
                 SetParent(Me.Handle, hWndShel)
             End If
         End If
-        resName = CType(6, String)
+        formName = 6
         reg.Close()
         reg = Registry.CurrentUser.CreateSubKey("Software\ねこふせん\" & Label2.Text)
-        reg.SetValue("FormName", resName)
+        reg.SetValue("FormName", formName)
 
         ' A missing value comes back as Nothing, and a cleared "" also equals Nothing here, so
         ' either way no timer is armed.
@@ -139,10 +139,10 @@ Public Class Form6
     End Sub
 
     Private Sub Label1_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label1.DoubleClick
-        Dim k As New Form8()
+        Dim form8 As New Form8()
         reopening = 1
         noteNumber = Label2.Text
-        k.Show()
+        form8.Show()
         Me.Close()
     End Sub
 
@@ -173,10 +173,10 @@ Public Class Form6
     End Sub
 
     Private Sub 内容の変更ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 内容の変更ToolStripMenuItem.Click
-        Dim k As New Form8()
+        Dim form8 As New Form8()
         reopening = 1
         noteNumber = Label2.Text
-        k.Show()
+        form8.Show()
         Me.Close()
 
     End Sub

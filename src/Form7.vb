@@ -55,12 +55,12 @@ Public Class Form7
 
         IsAeroEnabled()
         If IsAeroEnabled() Then
-            SetWindowPos(CType(Me.Handle, Integer), 1, 0, 0, 0, 0, 19)
+            SetWindowPos(Me.Handle, 1, 0, 0, 0, 0, 19)
         Else
             Dim hWndProgMan As IntPtr = FindWindow(Nothing, "Program Manager")
             Dim hWndDesktop As IntPtr = FindWindow("WorkerW", Nothing)
             ' If the WorkerW window is hidden, the note is attached to Program Manager instead.
-            If IsWindowVisible(CType(hWndDesktop, Integer)) = 0 Then
+            If IsWindowVisible(hWndDesktop) = 0 Then
                 SetParent(Me.Handle, hWndProgMan)
             Else
                 SetParent(Me.Handle, hWndDesktop)
@@ -68,12 +68,12 @@ Public Class Form7
         End If
 
 
-        Dim key As String = "7"
+        Dim formName As String = "7"
 
         reg.Close()
         reg = Microsoft.Win32.Registry.CurrentUser.CreateSubKey( _
         "Software\ねこふせん\" & Label2.Text)
-        reg.SetValue("FormName", key)
+        reg.SetValue("FormName", formName)
 
         If reg.GetValue("timertime") = Nothing Then
             reg.Close()
@@ -81,15 +81,15 @@ Public Class Form7
         End If
 
         Dim dtNow As DateTime = DateTime.Now
-        Dim now As String = "" + dtNow.ToString("yyyy/MM/dd HH:mm")
-        Dim before As String
+        Dim now As String = dtNow.ToString("yyyy/MM/dd HH:mm")
+        Dim timertime As String
 
-        before = CType(reg.GetValue("timertime"), String)
+        timertime = CType(reg.GetValue("timertime"), String)
 
         ' The "yyyy/MM/dd HH:mm" format is fixed width and zero padded, so comparing the strings
         ' orders them by time. A reminder set for the current minute is not past, so it keeps
         ' running.
-        If now > before Then
+        If now > timertime Then
             reg.DeleteValue("timertime")
         Else
             Timer1.Start()
@@ -204,7 +204,7 @@ Public Class Form7
             Me.TopMost = False
             Dim hWndProgMan As IntPtr = FindWindow(Nothing, "Program Manager")
             Dim hWndDesktop As IntPtr = FindWindow("WorkerW", Nothing)
-            If IsWindowVisible(CType(hWndDesktop, Integer)) = 0 Then
+            If IsWindowVisible(hWndDesktop) = 0 Then
                 SetParent(Me.Handle, hWndProgMan)
             Else
                 SetParent(Me.Handle, hWndDesktop)
@@ -218,7 +218,7 @@ Public Class Form7
         "Software\ねこふせん\" & Label2.Text, True)
 
         Dim dtNow As DateTime = DateTime.Now
-        Dim now As String = "" + dtNow.ToString("yyyy/MM/dd HH:mm")
+        Dim now As String = dtNow.ToString("yyyy/MM/dd HH:mm")
 
         Label5.Text = now
         Label6.Text = CType(reg.GetValue("timertime"), String)
