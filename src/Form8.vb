@@ -1,11 +1,11 @@
 Imports System.IO
 Imports Microsoft.Win32
 Public Class Form8
-    Dim a As String
-    Dim b As String
-    Dim c As String
+    Dim locationX As String
+    Dim locationY As String
+    Dim formName As String
     Dim d As String
-    Dim dai As String
+    Dim textPath As String
     Dim newmemo As Boolean
     Public Sub New()
         InitializeComponent()
@@ -47,9 +47,9 @@ Public Class Form8
         Dim c6 As New Form6
         Dim c7 As New Form7
         Dim c9 As New Form9
-        dai = texts + "\" & noteNumber & ".txt"
+        textPath = texts + "\" & noteNumber & ".txt"
         ' The note is read from texts\<noteNumber>.txt, which stays until Button1 writes it anew.
-        TextFile = New StreamReader(dai, System.Text.Encoding.GetEncoding(932))
+        TextFile = New StreamReader(textPath, System.Text.Encoding.GetEncoding(932))
         TextBox1.Text = TextFile.ReadToEnd
         ' Label1 keeps the text as loaded, so the click can tell whether it changed and log the
         ' old version.
@@ -57,16 +57,16 @@ Public Class Form8
         TextFile.Close()
         Dim r As RegistryKey = _
             Registry.CurrentUser.OpenSubKey("Software\ねこふせん\" & noteNumber, False)
-        ' Without a saved entry for this note, c stays unset and the click opens Form2.
+        ' Without a saved entry for this note, formName stays unset and the click opens Form2.
         If r Is Nothing Then
             Exit Sub
         Else
             TextBox2.Text = CInt(r.GetValue("LocationX"))
             TextBox3.Text = CInt(r.GetValue("LocationY"))
             TextBox4.Text = CInt(r.GetValue("FormName"))
-            a = TextBox2.Text
-            b = TextBox3.Text
-            c = TextBox4.Text
+            locationX = TextBox2.Text
+            locationY = TextBox3.Text
+            formName = TextBox4.Text
 
             Form1.TextBox2.Text = CInt(r.GetValue("LocationX"))
             Form1.TextBox3.Text = CInt(r.GetValue("LocationY"))
@@ -91,28 +91,28 @@ Public Class Form8
         Else
             newmemo = True
         End If
-        If c = 2 Then
+        If formName = 2 Then
             c2.Show()
-        ElseIf c = 3 Then
+        ElseIf formName = 3 Then
             c3.Show()
-        ElseIf c = 4 Then
+        ElseIf formName = 4 Then
             c4.Show()
-        ElseIf c = 5 Then
+        ElseIf formName = 5 Then
             c5.Show()
-        ElseIf c = 6 Then
+        ElseIf formName = 6 Then
             c6.Show()
-        ElseIf c = 7 Then
+        ElseIf formName = 7 Then
             c7.Show()
-        ElseIf c = 9 Then
+        ElseIf formName = 9 Then
             c9.Show()
         Else
             c2.Show()
         End If
 
-        dai = texts + "\" & noteNumber & ".txt"
-        File.Delete(dai)
+        textPath = texts + "\" & noteNumber & ".txt"
+        File.Delete(textPath)
         ' Saved in code page 932, as it is loaded.
-        TextFile = New System.IO.StreamWriter(dai, False, System.Text.Encoding.GetEncoding(&H3A4))
+        TextFile = New System.IO.StreamWriter(textPath, False, System.Text.Encoding.GetEncoding(&H3A4))
         TextFile.Write(TextBox1.Text)
         TextFile.Close()
         If Form1.ログをとるToolStripMenuItem.Checked And newmemo = True Then
@@ -120,11 +120,11 @@ Public Class Form8
             Dim llf As String
             llf = logFolder + "\log.txt"
             LogFile = New StreamWriter(llf, True, System.Text.Encoding.GetEncoding(&H3A4))
-            Dim a As Date = Date.Now ' 現在の日付を取得する
+            Dim today As Date = Date.Now ' 現在の日付を取得する
             ' Each entry is a blank line, "変更日" with the time, then the old and new text under
             ' their headings.
             LogFile.Write(Chr(13) + Chr(10) + "変更日")
-            LogFile.Write(a.ToString() + Chr(13) + Chr(10))
+            LogFile.Write(today.ToString() + Chr(13) + Chr(10))
             LogFile.Write("（変更前）" + Chr(13) + Chr(10) + Label1.Text)
             LogFile.Write(Chr(13) + Chr(10) + "（変更後）" + Chr(13) + Chr(10) + TextBox1.Text + Chr(13) + Chr(10))
             LogFile.Close()

@@ -30,13 +30,13 @@ Public Class Form9
     Private Sub Form9_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
 
         'Form8を表示
-        Dim suutijuuji As Form8 = New Form8
+        Dim form8 As Form8 = New Form8
         'カウントを１に
         reopening = 1
         '付箋のナンバーを送る
         noteNumber = Label2.Text
         'Form8へ表示
-        suutijuuji.Show()
+        form8.Show()
 
         'Form9を閉じる
         Me.Close()
@@ -137,13 +137,13 @@ Public Class Form9
         End If
 
         Dim strNow As String
-        Dim datetime As DateTime
-        datetime = DateTime.Now
+        Dim dt As DateTime
+        dt = DateTime.Now
         ' This format is fixed-width with the largest unit first, so string order follows time
         ' order. A stored time earlier than now is dropped, and an equal or later one starts the
         ' timer. "/" becomes the current culture's date separator, so timertime must be written
         ' under the same culture.
-        strNow = datetime.ToString("yyyy/MM/dd HH:mm")
+        strNow = dt.ToString("yyyy/MM/dd HH:mm")
         Dim strtime As String
         strtime = reg.GetValue("timertime")
         '日付と時間が２つともあっていたら
@@ -209,13 +209,13 @@ Public Class Form9
     ''' </summary>
     Private Sub Label1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.DoubleClick
         'Form8を表示
-        Dim suutijuuji As Form8 = New Form8
+        Dim form8 As Form8 = New Form8
         'カウントを１に
         reopening = 1
         '付箋のナンバーを送る
         noteNumber = Label2.Text
         'Form8へ表示
-        suutijuuji.Show()
+        form8.Show()
 
         'Form9を閉じる
         Me.Close()
@@ -282,13 +282,13 @@ Public Class Form9
 
     Private Sub 内容の変更ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 内容の変更ToolStripMenuItem.Click
         'Form8を表示
-        Dim suutijuuji As Form8 = New Form8
+        Dim form8 As Form8 = New Form8
         'カウントを１に
         reopening = 1
         '付箋のナンバーを送る
         noteNumber = Label2.Text
         'Form8へ表示
-        suutijuuji.Show()
+        form8.Show()
 
         'Form9を閉じる
         Me.Close()
@@ -354,9 +354,9 @@ Public Class Form9
 
         '今の時間を取得
         Dim strNow As String
-        Dim datetime As DateTime
-        datetime = DateTime.Now
-        strNow = datetime.ToString("yyyy/MM/dd HH:mm")
+        Dim dt As DateTime
+        dt = DateTime.Now
+        strNow = dt.ToString("yyyy/MM/dd HH:mm")
 
         'mainに日付の文字列を代入 
         Label5.Text = strNow
@@ -406,10 +406,10 @@ Public Class Form9
     ''' Label6 and never match.
     ''' </summary>
     Private Sub タイマーToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles タイマーToolStripMenuItem.Click
-        Dim timer As Form10 = New Form10
+        Dim form10 As Form10 = New Form10
 
         'Form10を表示
-        timer.Show()
+        form10.Show()
 
 
         'Form10にラベルの数字(ナンバリング)を渡す
